@@ -109,6 +109,24 @@ Partial Public Class POSGarvarex
     End Function
 
     ''' <summary>
+    ''' Next receipt number for this store and day: LOK, yyMMdd and a four-digit sequence one past
+    ''' the highest saved receipt header with that prefix, so two sales never share one.
+    ''' </summary>
+    Function genNota() As String
+        Dim prefix As String = Trim(var.lok) & DateTime.Now.ToString("yyMMdd")
+        Dim cmdNota As New Odbc.OdbcCommand("SELECT MAX(NOTA) AS NOTA FROM SANG WHERE NOTA LIKE ?", con)
+        cmdNota.Parameters.AddWithValue("@NOTA", prefix & "%")
+        Dim adptrNota As New Odbc.OdbcDataAdapter(cmdNota)
+        Dim dtNota As New DataTable
+        adptrNota.Fill(dtNota)
+        Dim urut As Integer = 1
+        If dtNota.Rows(0)("NOTA") IsNot DBNull.Value Then
+            urut = CInt(Strings.Right(Trim(dtNota.Rows(0)("NOTA")), 4)) + 1
+        End If
+        Return prefix & urut.ToString("0000")
+    End Function
+
+    ''' <summary>
     ''' Same buttons as baru, but the grid rows are kept. Only the voucher and payment totals are
     ''' reset, so the cashier returns to the item list.
     ''' </summary>

@@ -26,6 +26,66 @@ Partial Public Class POSGarvarex
 
     End Sub
 
+    Sub printTunai(nota As String)
+        mdlprint.RawPrinter.PrintRaw(PD.PrinterSettings.PrinterName, struk(nota, ""))
+    End Sub
+
+    Sub printVoid(nota As String)
+        mdlprint.RawPrinter.PrintRaw(PD.PrinterSettings.PrinterName, struk(nota, "*** VOID / RETUR ***"))
+    End Sub
+
+    ''' <summary>
+    ''' Receipt text of a saved receipt, read from its header (SANG) and lines (TBILL); judul, when
+    ''' given, is printed under the receipt number.
+    ''' </summary>
+    Function struk(nota As String, judul As String) As String
+        Dim cmdH As New OdbcCommand("SELECT * FROM SANG WHERE NOTA=?", con)
+        cmdH.Parameters.AddWithValue("@NOTA", nota)
+        Dim dtH As New DataTable
+        Dim adpH As New OdbcDataAdapter(cmdH)
+        adpH.Fill(dtH)
+        If dtH.Rows.Count = 0 Then
+            Throw New Exception("Nota " & nota & " tidak ditemukan")
+        End If
+        Dim h As DataRow = dtH.Rows(0)
+        Dim cmdD As New OdbcCommand("SELECT * FROM TBILL WHERE NOTA=? ORDER BY URUT", con)
+        cmdD.Parameters.AddWithValue("@NOTA", nota)
+        Dim dtD As New DataTable
+        Dim adpD As New OdbcDataAdapter(cmdD)
+        adpD.Fill(dtD)
+
+        Dim sb As New System.Text.StringBuilder
+        Dim baris = Sub(kiri As String, kanan As Object)
+                        Dim k As String = Format(Val(kanan), "#,##0")
+                        sb.AppendLine(Strings.Left(kiri, 39 - k.Length).PadRight(40 - k.Length) & k)
+                    End Sub
+        sb.AppendLine(var.gudang)
+        sb.AppendLine("No   : " & Trim(h("NOTA")))
+        If judul <> "" Then sb.AppendLine(judul)
+        sb.AppendLine("Tgl  : " & CDate(h("TGL")).ToString("dd/MM/yyyy") & " " & Trim(h("JAMD") & ""))
+        sb.AppendLine("Kasir: " & Trim(h("USERID") & ""))
+        sb.AppendLine(New String("-"c, 40))
+        For Each d As DataRow In dtD.Rows
+            sb.AppendLine(Strings.Left(Trim(d("NAMA") & ""), 40))
+            baris("  " & Format(d("QTY"), "0.##") & " x " & Format(d("HARGA"), "#,##0") & If(Val(d("DISC")) <> 0, " -" & Format(d("DISC"), "0.##") & "%", ""), d("TOTAL"))
+        Next
+        sb.AppendLine(New String("-"c, 40))
+        baris("Sub Total", h("STOTAL"))
+        baris("Voucher", h("NVOC"))
+        baris("Donasi", h("NPB"))
+        baris("Grand Total", h("GTOTAL"))
+        baris("Tunai", h("NTUNAI"))
+        baris("Debet", h("NDEBET"))
+        baris("Kredit", h("NKREDIT"))
+        baris("Kembali", h("NKEMBALI"))
+        If Val(h("NPIUTANG")) <> 0 Then baris("Piutang " & Trim(h("KODE") & ""), h("NPIUTANG"))
+        Dim pesan As String = Trim(h("TRXMSG") & "")
+        If pesan <> "" And pesan <> "-" Then sb.AppendLine(pesan)
+        sb.AppendLine("Terima Kasih")
+        sb.AppendLine(vbLf & vbLf & vbLf)
+        Return sb.ToString()
+    End Function
+
     Private Sub btnDrawer_Click(sender As System.Object, e As System.EventArgs) Handles btnDrawer.Click
         Try
             Auth.ShowDialog()

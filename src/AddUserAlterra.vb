@@ -1,0 +1,3 @@
+Public Class AddUserAlterra
+
+End Class

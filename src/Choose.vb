@@ -1,0 +1,3 @@
+Public Class Choose
+
+End Class

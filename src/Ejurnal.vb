@@ -1,0 +1,3 @@
+Public Class Ejurnal
+
+End Class

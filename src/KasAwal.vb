@@ -1,0 +1,3 @@
+Public Class KasAwal
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Login
+
+End Class

@@ -1,0 +1,3 @@
+Public Class NotaKaryawan
+
+End Class

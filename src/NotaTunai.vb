@@ -1,0 +1,3 @@
+Public Class NotaTunai
+
+End Class

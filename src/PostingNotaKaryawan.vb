@@ -1,0 +1,3 @@
+Public Class PostingNotaKaryawan
+
+End Class

@@ -1,0 +1,3 @@
+Public Class RePrint
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Result
+
+End Class

@@ -1,0 +1,3 @@
+Public NotInheritable Class SplashScreen
+
+End Class

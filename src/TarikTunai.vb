@@ -1,0 +1,3 @@
+Public Class TarikTunai
+
+End Class

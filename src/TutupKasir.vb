@@ -1,0 +1,3 @@
+Public Class TutupKasir
+
+End Class

@@ -1,0 +1,3 @@
+Public Class loadingForm
+
+End Class

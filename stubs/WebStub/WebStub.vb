@@ -1,0 +1,77 @@
+' Stand-in for the store's web services (member lookup, voucher lookup and voucher update), on
+' 127.0.0.1. It answers from its own data file and writes back what it changes.
+' Usage: WebStub <port> <data file>
+Imports System.IO
+Imports System.Net
+Imports System.Security
+Imports System.Text
+Imports System.Xml
+
+Module WebStub
+
+    Private data As New XmlDocument
+    Private dataFile As String
+
+    Sub Main(args As String())
+        dataFile = args(1)
+        data.Load(dataFile)
+        Dim listener As New HttpListener
+        listener.Prefixes.Add("http://127.0.0.1:" & args(0) & "/")
+        listener.Start()
+        Do
+            Dim ctx As HttpListenerContext = listener.GetContext()
+            Dim answer As String
+            Try
+                Dim body As String = New StreamReader(ctx.Request.InputStream).ReadToEnd()
+                SyncLock data
+                    answer = Handle(ctx.Request.Url.AbsolutePath, ctx.Request.QueryString, body)
+                End SyncLock
+            Catch ex As Exception
+                ctx.Response.StatusCode = 500
+                answer = ex.Message
+            End Try
+            Dim bytes As Byte() = Encoding.UTF8.GetBytes(answer)
+            ctx.Response.ContentType = If(answer.StartsWith("{"), "application/json", "application/xml")
+            ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
+            ctx.Response.Close()
+        Loop
+    End Sub
+
+    Private Function Handle(path As String, query As Specialized.NameValueCollection, body As String) As String
+        Select Case path
+            Case "/member"
+                Dim m As XmlElement = data.SelectSingleNode("/WebStub/member[@kode=" & Lit(query("kode")) & "]")
+                If m Is Nothing Then Return "<Garvarex><data><jenis>0</jenis><nama>KODE MEMBER TIDAK DITEMUKAN</nama></data></Garvarex>"
+                Return "<Garvarex><data><jenis>" & Esc(m.GetAttribute("jenis")) & "</jenis><nama>" & Esc(m.GetAttribute("nama")) & "</nama></data></Garvarex>"
+            Case "/voucher"
+                Dim v As XmlElement = data.SelectSingleNode("/WebStub/voucher[@noseri=" & Lit(query("noseri")) & " and @used='F']")
+                If v Is Nothing Then Return "<Voucher></Voucher>"
+                Return "<Voucher><data><dvalid>" & Esc(v.GetAttribute("dvalid")) & "</dvalid><nilai>" & Esc(v.GetAttribute("nilai")) & "</nilai></data></Voucher>"
+            Case "/voucher/update"
+                Dim req As New XmlDocument
+                req.LoadXml(body)
+                Dim n As Integer = 0
+                For Each s As XmlNode In req.SelectNodes("/Data/Voucher/noseri")
+                    Dim v As XmlElement = data.SelectSingleNode("/WebStub/voucher[@noseri=" & Lit(s.InnerText) & "]")
+                    If v IsNot Nothing Then
+                        v.SetAttribute("used", "T")
+                        n += 1
+                    End If
+                Next
+                data.Save(dataFile)
+                Return "<Result><updated>" & n & "</updated></Result>"
+        End Select
+        Throw New ArgumentException("unknown path " & path)
+    End Function
+
+    Private Function Lit(s As String) As String
+        s = If(s, "")
+        If s.Contains("'") Then Return "concat('" & s.Replace("'", "', ""'"", '") & "')"
+        Return "'" & s & "'"
+    End Function
+
+    Private Function Esc(s As String) As String
+        Return SecurityElement.Escape(s)
+    End Function
+
+End Module
