@@ -1,8 +1,8 @@
 Imports System.Data.Odbc
 
 ''' <summary>
-''' Test helpers: SQL against the stand-in database, and a pump that answers the program's own
-''' dialogs (message boxes and forms opened with ShowDialog) the way a cashier would.
+''' Test helpers: SQL against the stand-in database, one thread for all forms, and a pump that
+''' answers the program's own dialogs (message boxes and ShowDialog forms) as a cashier would.
 ''' </summary>
 Module Helpers
 
@@ -30,34 +30,35 @@ Module Helpers
     End Function
 
     Public Messages As New List(Of String)
-    Private ReadOnly steps As New Queue(Of Func(Of Form, Boolean))
-    Private WithEvents pump As Timer
     Public Answer As DialogResult = DialogResult.Yes
+    Private ReadOnly steps As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private WithEvents pump As Timer
 
     ''' <summary>
-    ''' Queues a step for the next dialog form: it gets the open form and returns True once done.
-    ''' Message boxes are recorded in Messages and answered with Answer.
+    ''' Queues what to do with the next dialog of form type T once it is shown. Message boxes are
+    ''' recorded in Messages and answered with Answer.
     ''' </summary>
-    Public Sub OnDialog(stepAction As Func(Of Form, Boolean))
-        steps.Enqueue(stepAction)
-        StartPump()
-    End Sub
-
-    Public Sub StartPump()
-        If pump Is Nothing Then
-            pump = New Timer With {.Interval = 50}
-            pump.Start()
-        End If
+    Public Sub OnDialog(Of T As Form)(todo As Action(Of T))
+        steps.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) todo(DirectCast(f, T))))
     End Sub
 
     Private Sub pump_Tick(sender As Object, e As EventArgs) Handles pump.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Visible OrElse Not f.Modal Then Continue For
+            If Not f.Visible Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
-                Messages.Add(MessageText(f))
-                ClickAnswer(f)
-            ElseIf steps.Count > 0 Then
-                If steps.Peek()(f) Then steps.Dequeue()
+                If f.Tag Is Nothing Then
+                    f.Tag = "answered"
+                    Messages.Add(MessageText(f))
+                    f.DialogResult = Answer
+                End If
+            ElseIf f.Modal Then
+                Dim i = steps.FindIndex(Function(s) s.Key Is f.GetType())
+                If i >= 0 Then
+                    Dim todo = steps(i).Value
+                    steps.RemoveAt(i)
+                    ' Posted, not called: a dialog opened from inside Tick would stop the timer.
+                    f.BeginInvoke(todo, f)
+                End If
             End If
         Next
     End Sub
@@ -67,32 +68,10 @@ Module Helpers
         Return If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text)
     End Function
 
-    Private Sub ClickAnswer(f As Form)
-        Dim names = {Answer.ToString(), "OK", "Yes"}
-        For Each n In names
-            For Each b In AllControls(f).OfType(Of Button)()
-                If b.DialogResult.ToString() = n Then
-                    b.PerformClick()
-                    Return
-                End If
-            Next
-        Next
-    End Sub
-
-    Private Iterator Function AllControls(c As Control) As IEnumerable(Of Control)
-        For Each x As Control In c.Controls
-            Yield x
-            For Each y In AllControls(x)
-                Yield y
-            Next
-        Next
-    End Function
-
     ''' <summary>
-    ''' Lets queued keys, timers and dialogs run for a while on this thread.
+    ''' Lets queued keys, timers and dialogs run for a while.
     ''' </summary>
     Public Sub Pause(Optional ms As Integer = 300)
-        StartPump()
         Dim until = DateTime.Now.AddMilliseconds(ms)
         While DateTime.Now < until
             Application.DoEvents()
@@ -101,17 +80,67 @@ Module Helpers
     End Sub
 
     ''' <summary>
-    ''' A step that fills Auth with a supervisor's (or anyone's) id and password and presses Proses.
+    ''' Answers the next Auth with this user id and password.
     ''' </summary>
-    Public Function Approve(user As String, pass As String) As Func(Of Form, Boolean)
-        Return Function(f)
-                   Dim a = TryCast(f, lorbetra.Auth)
-                   If a Is Nothing Then Return False
-                   a.txtUserId.Text = user
-                   a.txtPassword.Text = pass
-                   a.btnProses.PerformClick()
-                   Return True
-               End Function
-    End Function
+    Public Sub Approve(user As String, pass As String)
+        OnDialog(Of lorbetra.Auth)(Sub(a)
+                                       a.txtUserId.Text = user
+                                       a.txtPassword.Text = pass
+                                       a.btnProses.PerformClick()
+                                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Logs a user in through the main window's Log-In button and the Login form.
+    ''' </summary>
+    Public Sub LogInAs(user As String, pass As String)
+        Pos.Show()
+        Pos.standBy()
+        Pos.notLogin()
+        Sql("update kasir set login='F' where userid=?", user)
+        OnDialog(Of lorbetra.Login)(Sub(l)
+                                        l.txtUserid.Text = user
+                                        l.txtPassword.Text = pass
+                                        l.btnLogin.PerformClick()
+                                    End Sub)
+        Pos.btnLogIn.PerformClick()
+    End Sub
+
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private uiThread As Threading.Thread
+
+    ''' <summary>
+    ''' Runs a test body on the one thread that owns every form, and rethrows its failure.
+    ''' </summary>
+    Public Sub Ui(body As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Threading.Thread(Sub()
+                                                pump = New Timer With {.Interval = 50}
+                                                pump.Start()
+                                                For Each w In work.GetConsumingEnumerable()
+                                                    w()
+                                                Next
+                                            End Sub)
+            uiThread.SetApartmentState(Threading.ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+        End If
+        Dim err As Exception = Nothing
+        Dim done As New Threading.ManualResetEvent(False)
+        work.Add(Sub()
+                     Try
+                         Messages.Clear()
+                         Answer = DialogResult.Yes
+                         body()
+                     Catch ex As Exception
+                         err = ex
+                     Finally
+                         steps.Clear()
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.WaitOne(30000) Then Throw New TimeoutException("the form is stuck in a dialog")
+        If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
+    End Sub
 
 End Module

@@ -3,14 +3,16 @@ Public Class StartTests
 
     <Fact>
     Public Sub MainWindowLoadsStoreAndLoggedOutState()
-        Pos.Show()
-        Pause()
-        Assert.Equal("TOKO GARVAREX PUSAT", Pos.Label1.Text)
-        Assert.True(Pos.btnLogIn.Enabled)
-        Assert.True(Pos.btnKeluar.Enabled)
-        Assert.False(Pos.btnBaru.Enabled)
-        Assert.False(Pos.btnBayar.Enabled)
-        Assert.Empty(Messages)
+        Ui(Sub()
+               Pos.Show()
+               Pause()
+               Assert.Equal("TOKO GARVAREX PUSAT", Pos.Label1.Text)
+               Assert.True(Pos.btnLogIn.Enabled)
+               Assert.True(Pos.btnKeluar.Enabled)
+               Assert.False(Pos.btnBaru.Enabled)
+               Assert.False(Pos.btnBayar.Enabled)
+               Assert.Empty(Messages)
+           End Sub)
     End Sub
 
 End Class
