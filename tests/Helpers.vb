@@ -131,6 +131,10 @@ Module Helpers
                      Try
                          Messages.Clear()
                          Answer = DialogResult.Yes
+                         ' Every test starts from a freshly loaded main window.
+                         Pos.Dispose()
+                         Pos.Show()
+                         Pause(100)
                          body()
                      Catch ex As Exception
                          err = ex

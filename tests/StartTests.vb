@@ -4,6 +4,9 @@ Public Class StartTests
     <Fact>
     Public Sub MainWindowLoadsStoreAndLoggedOutState()
         Ui(Sub()
+               ' As at a fresh start: nobody is logged in yet.
+               lorbetra.Init.userid = ""
+               Pos.Dispose()
                Pos.Show()
                Pause()
                Assert.Equal("TOKO GARVAREX PUSAT", Pos.Label1.Text)
