@@ -12,7 +12,7 @@ CREATE TABLE drawer (userid varchar(20) NOT NULL, tgl date NOT NULL, kasawal num
 CREATE TABLE edc (edcname varchar(30) NOT NULL);
 CREATE TABLE cust (kode varchar(20) PRIMARY KEY, nama varchar(60) NOT NULL);
 
-CREATE TABLE stok (bara1 varchar(20) PRIMARY KEY, bara varchar(20) NOT NULL, nama varchar(60) NOT NULL,
+CREATE TABLE stok (bara1 char(20) PRIMARY KEY, bara char(20) NOT NULL, nama varchar(60) NOT NULL,
   satuan varchar(10) NOT NULL, qty numeric(10,2) NOT NULL DEFAULT 1, minq integer NOT NULL DEFAULT 0,
   maxq integer NOT NULL DEFAULT 1000, hjual numeric(14,2) NOT NULL, hjualm numeric(14,2) NOT NULL,
   hbest numeric(14,2) NOT NULL DEFAULT 0, haver numeric(14,2) NOT NULL DEFAULT 0,

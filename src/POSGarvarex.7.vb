@@ -11,12 +11,20 @@ Partial Public Class POSGarvarex
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' Mono raises CellEndEdit before it commits the typed value and makes the new row a real one,
+    ''' so the handler below runs once that is done.
+    ''' </summary>
+    Private Sub DataGridView1_CellEndEditDone(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
+        BeginInvoke(New Action(Sub() DataGridView1_CellEndEdit(sender, e)))
+    End Sub
+
+    ''' <summary>
     ''' Runs when a grid cell leaves edit mode. Column 0 takes a barcode, a "?" lookup or a "qty+"
     ''' prefix. Columns 2, 4 and 5 recompute the row from Cells(2) times Cells(4), less the Cells(5)
     ''' percent. var.subTotalTop is kept equal to the sum of the TOTAL cells: each path subtracts a
     ''' row's old TOTAL before it writes a new one, then adds the new TOTAL back.
     ''' </summary>
-    Private Sub DataGridView1_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
+    Private Sub DataGridView1_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
         Try
             Dim maxQ, isFound, resetMaxQ, intRowtemp, totPcs As Integer
             Dim code, ketsat, ketsat2 As String
