@@ -147,4 +147,50 @@ Module Helpers
         If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
     End Sub
 
+    ''' <summary>
+    ''' Types a code into the barcode cell of the entry row and presses Enter, as a scanner does.
+    ''' </summary>
+    Public Sub Scan(code As String)
+        Dim g = Pos.DataGridView1
+        If Not g.IsCurrentCellInEditMode Then
+            g.CurrentCell = g("barcode", g.Rows.Count - 1)
+            g.BeginEdit(True)
+        End If
+        g.EditingControl.Text = code
+        g.EndEdit()
+        Pause(300)
+    End Sub
+
+    Public Sub NewSale()
+        Sql("delete from drawer where userid='kasir01'")
+        Sql("insert into drawer values ('kasir01', ?, 200000, 'F')", DateTime.Now.ToString("yyyyMMdd"))
+        LogInAs("kasir01", "kasir123")
+        Pos.btnBaru.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Presses a key in one of the main window's boxes, through that box's own KeyDown handler.
+    ''' </summary>
+    Public Sub Press(box As String, Optional k As Keys = Keys.Enter)
+        Dim handler = GetType(lorbetra.POSGarvarex).GetMethod(box & "_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        handler.Invoke(Pos, {Pos.Controls.Find(box, True)(0), New KeyEventArgs(k)})
+    End Sub
+
+    ''' <summary>
+    ''' Waits for the Result window that ends a payment, and returns its four figures.
+    ''' </summary>
+    Public Function AwaitResult() As String()
+        Dim figures As String() = Nothing
+        OnDialog(Of lorbetra.Result)(Sub(r)
+                                         figures = {r.lblTotal.Text, r.lblBayar.Text, r.lblVoucher.Text, r.lblKembali.Text}
+                                         r.Close()
+                                     End Sub)
+        Dim until = DateTime.Now.AddSeconds(20)
+        While figures Is Nothing AndAlso DateTime.Now < until
+            Pause(100)
+        End While
+        Pause(1500)
+        Return figures
+    End Function
+
 End Module

@@ -1,27 +1,6 @@
 <Collection("register")>
 Public Class SaleTests
 
-    ''' <summary>
-    ''' Types a code into the barcode cell of the entry row and presses Enter, as a scanner does.
-    ''' </summary>
-    Private Sub Scan(code As String)
-        Dim g = Pos.DataGridView1
-        If Not g.IsCurrentCellInEditMode Then
-            g.CurrentCell = g("barcode", g.Rows.Count - 1)
-            g.BeginEdit(True)
-        End If
-        g.EditingControl.Text = code
-        g.EndEdit()
-        Pause(300)
-    End Sub
-
-    Private Sub NewSale()
-        Sql("delete from drawer where userid='kasir01'")
-        Sql("insert into drawer values ('kasir01', ?, 200000, 'F')", DateTime.Now.ToString("yyyyMMdd"))
-        LogInAs("kasir01", "kasir123")
-        Pos.btnBaru.PerformClick()
-    End Sub
-
     Private Function Line(i As Integer) As String
         Dim r = Pos.DataGridView1.Rows(i)
         Return Trim(r.Cells(0).Value) & "|" & r.Cells(1).Value & "|" & Val(r.Cells(2).Value) & "|" & Val(r.Cells(4).Value) & "|" & Val(r.Cells(6).Value)
