@@ -15,7 +15,7 @@ CREATE TABLE cust (kode varchar(20) PRIMARY KEY, nama varchar(60) NOT NULL);
 CREATE TABLE stok (bara1 char(20) PRIMARY KEY, bara char(20) NOT NULL, nama varchar(60) NOT NULL,
   satuan varchar(10) NOT NULL, qty numeric(10,2) NOT NULL DEFAULT 1, minq integer NOT NULL DEFAULT 0,
   maxq integer NOT NULL DEFAULT 1000, hjual numeric(14,2) NOT NULL, hjualm numeric(14,2) NOT NULL,
-  hbest numeric(14,2) NOT NULL DEFAULT 0, haver numeric(14,2) NOT NULL DEFAULT 0,
+  hbest numeric(14,0) NOT NULL DEFAULT 0, haver numeric(14,2) NOT NULL DEFAULT 0,
   dbest numeric(6,2) NOT NULL DEFAULT 0, hargag numeric(14,2) NOT NULL DEFAULT 0,
   qtyg numeric(10,2) NOT NULL DEFAULT 0, qtygm numeric(10,2) NOT NULL DEFAULT 0, pbara varchar(20) NOT NULL DEFAULT '',
   klipat char(1) NOT NULL DEFAULT 'T', jpromo varchar(2) NOT NULL DEFAULT '-', best2 date,

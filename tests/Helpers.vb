@@ -31,6 +31,7 @@ Module Helpers
 
     Public Messages As New List(Of String)
     Public Answer As DialogResult = DialogResult.Yes
+    Public InputAnswer As String
     Private ReadOnly steps As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     Private WithEvents pump As Timer
 
@@ -51,6 +52,15 @@ Module Helpers
                     Messages.Add(MessageText(f))
                     f.DialogResult = Answer
                 End If
+            ElseIf f.GetType() Is GetType(Form) AndAlso InputAnswer IsNot Nothing AndAlso f.Tag Is Nothing Then
+                ' InputBox: type the answer and press its OK button.
+                f.Tag = "answered"
+                Dim answerText = InputAnswer
+                f.BeginInvoke(New Action(Sub()
+                                             Dim boxes = AllControls(f).ToList()
+                                             boxes.OfType(Of TextBox)().First().Text = answerText
+                                             boxes.OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.OK OrElse b.Text = "OK").PerformClick()
+                                         End Sub))
             ElseIf f.Modal Then
                 Dim i = steps.FindIndex(Function(s) s.Key Is f.GetType())
                 If i >= 0 Then
@@ -62,6 +72,15 @@ Module Helpers
             End If
         Next
     End Sub
+
+    Private Iterator Function AllControls(c As Control) As IEnumerable(Of Control)
+        For Each x As Control In c.Controls
+            Yield x
+            For Each y In AllControls(x)
+                Yield y
+            Next
+        Next
+    End Function
 
     Private Function MessageText(f As Form) As String
         Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -131,6 +150,7 @@ Module Helpers
                      Try
                          Messages.Clear()
                          Answer = DialogResult.Yes
+                         InputAnswer = Nothing
                          ' Every test starts from a freshly loaded main window.
                          Pos.Dispose()
                          Pos.Show()
@@ -150,9 +170,13 @@ Module Helpers
     ''' <summary>
     ''' Types a code into the barcode cell of the entry row and presses Enter, as a scanner does.
     ''' </summary>
-    Public Sub Scan(code As String)
+    Public Sub Scan(code As String, Optional row As Integer = -1)
         Dim g = Pos.DataGridView1
-        If Not g.IsCurrentCellInEditMode Then
+        If row >= 0 Then
+            g.EndEdit()
+            g.CurrentCell = g("barcode", row)
+            g.BeginEdit(True)
+        ElseIf Not g.IsCurrentCellInEditMode Then
             g.CurrentCell = g("barcode", g.Rows.Count - 1)
             g.BeginEdit(True)
         End If
@@ -169,11 +193,12 @@ Module Helpers
     End Sub
 
     ''' <summary>
-    ''' Presses a key in one of the main window's boxes, through that box's own KeyDown handler.
+    ''' Presses a key in one of a form's boxes (the main window's by default), through that box's own KeyDown handler.
     ''' </summary>
-    Public Sub Press(box As String, Optional k As Keys = Keys.Enter)
-        Dim handler = GetType(lorbetra.POSGarvarex).GetMethod(box & "_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        handler.Invoke(Pos, {Pos.Controls.Find(box, True)(0), New KeyEventArgs(k)})
+    Public Sub Press(box As String, Optional k As Keys = Keys.Enter, Optional f As Form = Nothing)
+        f = If(f, Pos)
+        Dim handler = f.GetType().GetMethod(box & "_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        handler.Invoke(f, {f.Controls.Find(box, True)(0), New KeyEventArgs(k)})
     End Sub
 
     ''' <summary>

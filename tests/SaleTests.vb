@@ -52,4 +52,81 @@ Public Class SaleTests
            End Sub)
     End Sub
 
+    <Fact>
+    Public Sub PromotionsQtyPrefixAndBonusLines()
+        Ui(Sub()
+               NewSale()
+               Scan("3+")
+               Scan("8991004", 0)
+               Assert.Equal("8991004|TEH BOTOL|2|9000|18000", Line(0))
+               Assert.Equal("8991004|TEH BOTOL|1|10000|10000", Line(1))
+               Dim r = Pos.DataGridView1.Rows.Count - 1
+               Scan("3+", r)
+               Scan("8991005", r)
+               Assert.Equal("8991005|SUSU KOTAK|3|6000|18000", Line(r))
+               Assert.Equal("8991006|GELAS BONUS|1|0|0", Line(r + 1))
+               Assert.Equal(46000D, lorbetra.POSGarvarex.var.subTotalTop)
+               Scan("3+4", Pos.DataGridView1.Rows.Count - 1)
+               Assert.Contains("Salah format. Gunakan format 'qty+'", Messages)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QuantityChangeNeedsApprovalThenReprices()
+        Ui(Sub()
+               NewSale()
+               Scan("8991001")
+               Approve("spv01", "spv123")
+               Dim g = Pos.DataGridView1
+               g.EndEdit()
+               g.CurrentCell = g.Rows(0).Cells(2)
+               Pause()
+               g.BeginEdit(True)
+               g.EditingControl.Text = "3"
+               g.EndEdit()
+               Pause()
+               Assert.Equal("8991001|SABUN MANDI|3|5000|15000", Line(0))
+               Assert.Equal(15000D, lorbetra.POSGarvarex.var.subTotalTop)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteLineAndCancelSaleAreApprovedAndLogged()
+        Ui(Sub()
+               Sql("delete from log where memo like 'Batal Transaksi:%'")
+               NewSale()
+               Scan("8991001")
+               Scan("8991004")
+               Dim g = Pos.DataGridView1
+               g.EndEdit()
+               g.CurrentCell = g.Rows(1).Cells(1)
+               Pause()
+               Approve("spv01", "spv123")
+               Pos.HAPUSToolStripMenuItem.PerformClick()
+               Assert.Equal(5000D, lorbetra.POSGarvarex.var.subTotalTop)
+               Assert.Equal(1, Sql("select count(*)::int from log where memo like 'Batal Transaksi:8991004%' and spv='spv01'").Rows(0)(0))
+
+               Approve("spv01", "spv123")
+               Pos.btnBatal.PerformClick()
+               Assert.Equal(1, Sql("select count(*)::int from log where memo like 'Batal Transaksi:8991001%'").Rows(0)(0))
+               Assert.True(Pos.btnBaru.Enabled)
+               Assert.Equal(0, Pos.DataGridView1.Rows.Count - 1)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QuestionMarkFindsItemByName()
+        Ui(Sub()
+               NewSale()
+               OnDialog(Of lorbetra.FindStock)(Sub(f)
+                                                   f.txtCari.Text = "teh"
+                                                   Press("txtCari", Keys.Enter, f)
+                                                   Press("dgvHasil", Keys.Enter, f)
+                                               End Sub)
+               Scan("?")
+               Pause(800)
+               Assert.Equal("8991004", Trim(Pos.DataGridView1.Rows(0).Cells(0).Value))
+           End Sub)
+    End Sub
+
 End Class
