@@ -32,4 +32,18 @@ Module Init
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Rows of a query whose "?" markers take the given values in order.
+    ''' </summary>
+    Public Function ambil(sql As String, ParamArray nilai As Object()) As DataTable
+        Dim cmd As New OdbcCommand(sql, Init.con)
+        For Each n In nilai
+            cmd.Parameters.AddWithValue("@p", n)
+        Next
+        Dim dt As New DataTable
+        Dim adp As New OdbcDataAdapter(cmd)
+        adp.Fill(dt)
+        Return dt
+    End Function
+
 End Module

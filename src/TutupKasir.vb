@@ -2,17 +2,6 @@ Imports System.Data.Odbc
 
 Public Class TutupKasir
 
-    Private Function ambil(sql As String, ParamArray nilai As Object()) As DataTable
-        Dim cmd As New OdbcCommand(sql, Init.con)
-        For Each n In nilai
-            cmd.Parameters.AddWithValue("@p", n)
-        Next
-        Dim dt As New DataTable
-        Dim adp As New OdbcDataAdapter(cmd)
-        adp.Fill(dt)
-        Return dt
-    End Function
-
     ''' <summary>
     ''' The closing report of the cashier in txtUserid for today, from DRAWER, the saved receipts
     ''' (SANG) and the withdrawals logged with JNS 2; Nothing, after a message, when it cannot be made.
