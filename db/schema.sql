@@ -6,7 +6,7 @@ CREATE TABLE kasir (userid varchar(20) PRIMARY KEY, pass0 varchar(64) NOT NULL, 
 CREATE TABLE sisj (lokj varchar(10) NOT NULL);
 CREATE TABLE gudang (lok varchar(10) PRIMARY KEY, ket varchar(60) NOT NULL);
 CREATE TABLE cloudurl (fvoucher varchar(200), uvoucher varchar(200), reqelb varchar(200),
-  commelb varchar(200), fmember varchar(200));
+  commelb varchar(200), fmember varchar(200), alterra varchar(200));
 CREATE TABLE drawer (userid varchar(20) NOT NULL, tgl date NOT NULL, kasawal numeric(14,2) NOT NULL,
   tutup char(1) NOT NULL DEFAULT 'F', PRIMARY KEY (userid, tgl));
 CREATE TABLE edc (edcname varchar(30) NOT NULL);

@@ -236,7 +236,7 @@ Partial Public Class POSGarvarex
                     Dim readerTelkomsel As StreamReader
 
                     Try
-                        requestTelkomsel = CType(WebRequest.Create("https://billing.shop.example/api/mobileDetail?transaction_id=" & var.transaction_id & "&mac_address=" & var.macAddress), HttpWebRequest)
+                        requestTelkomsel = CType(WebRequest.Create(var.alterraUrl & "mobileDetail?transaction_id=" & var.transaction_id & "&mac_address=" & var.macAddress), HttpWebRequest)
 
                         responseTelkomsel = CType(requestTelkomsel.GetResponse(), HttpWebResponse)
                         readerTelkomsel = New StreamReader(responseTelkomsel.GetResponseStream)
@@ -313,7 +313,7 @@ Partial Public Class POSGarvarex
                     Dim response As HttpWebResponse = Nothing
                     Dim reader As StreamReader
 
-                    request = CType(WebRequest.Create("https://billing.shop.example/api/pdamDetail?transaction_id=" & var.transaction_id & "&mac_address=" & var.macAddress), HttpWebRequest)
+                    request = CType(WebRequest.Create(var.alterraUrl & "pdamDetail?transaction_id=" & var.transaction_id & "&mac_address=" & var.macAddress), HttpWebRequest)
 
                     response = CType(request.GetResponse(), HttpWebResponse)
                     reader = New StreamReader(response.GetResponseStream)
@@ -361,7 +361,7 @@ gagal:
                     Dim responseTelkomsel As HttpWebResponse = Nothing
                     Dim readerTelkomsel As StreamReader
 
-                    requestTelkomsel = CType(WebRequest.Create("https://billing.shop.example/api/telkomDetail?transaction_id=" & var.transaction_id & "&mac_address=" & var.macAddress), HttpWebRequest)
+                    requestTelkomsel = CType(WebRequest.Create(var.alterraUrl & "telkomDetail?transaction_id=" & var.transaction_id & "&mac_address=" & var.macAddress), HttpWebRequest)
 
                     responseTelkomsel = CType(requestTelkomsel.GetResponse(), HttpWebResponse)
                     readerTelkomsel = New StreamReader(responseTelkomsel.GetResponseStream)

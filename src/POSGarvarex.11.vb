@@ -35,7 +35,7 @@ Partial Public Class POSGarvarex
             'CEK MCASH
             'IF MCASH = 1 THEN CONFIRM RESPONSE
             If [var].isMcash = "1" Then
-                Dim webAddr1 As String = "http://pos-gateway.example/api/v1/pos_mcash/confirmation"
+                Dim webAddr1 As String = [var].commElbUrl
                 Dim httpWebRequest4 As System.Net.WebRequest = System.Net.WebRequest.Create(webAddr1)
                 httpWebRequest4.Method = "POST"
                 Dim dataStart1 As String = "<Data>"

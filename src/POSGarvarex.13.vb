@@ -55,6 +55,7 @@ Partial Public Class POSGarvarex
         Public Shared uVoucherUrl As String
         Public Shared reqElbUrl As String
         Public Shared commElbUrl As String
+        Public Shared alterraUrl As String
         Public Shared trxidMcash As String
         Public Shared ordercodeMcash As String
         Public Shared barcodeMcash As String

@@ -449,6 +449,7 @@ Partial Public Class POSGarvarex
                 var.uVoucherUrl = Trim(dtCrud.Rows(0)("uVoucher"))
                 var.reqElbUrl = Trim(dtCrud.Rows(0)("reqElb"))
                 var.commElbUrl = Trim(dtCrud.Rows(0)("commElb"))
+                var.alterraUrl = Trim(dtCrud.Rows(0)("alterra"))
 
                 lblSubTotalTop.Text = 0
                 lblTotItem.Text = 0

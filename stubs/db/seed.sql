@@ -6,7 +6,8 @@ INSERT INTO kasir (userid, pass0, posisi) VALUES ('spv01', md5('spv123'), 1), ('
 INSERT INTO edc VALUES ('BCA'), ('MANDIRI'), ('BRI');
 INSERT INTO cust VALUES ('M001', 'BUDI SANTOSO');
 INSERT INTO cloudurl VALUES ('http://127.0.0.1:58080/voucher?noseri=', 'http://127.0.0.1:58080/voucher/update',
-  'http://127.0.0.1:58080/mcash/inquiry', 'http://127.0.0.1:58080/mcash/confirmation', 'http://127.0.0.1:58080/member?kode=');
+  'http://127.0.0.1:58080/mcash/inquiry', 'http://127.0.0.1:58080/mcash/confirmation', 'http://127.0.0.1:58080/member?kode=',
+  'http://127.0.0.1:58080/alterra/');
 INSERT INTO stok (bara1, bara, nama, satuan, hjual, hjualm, hbest, dbest, hargag, qtyg, qtygm, minq, maxq, pbara, klipat, jpromo, best2, tetap, aktif) VALUES
  ('8991001', 'B001', 'SABUN MANDI', 'PCS', 5000, 4500, 0, 0, 0, 0, 0, 0, 1000, '', 'T', '-', NULL, 'F', 'T'),
  ('8991002', 'B002', 'KOPI SACHET', 'PCS', 10000, 9500, 9000, 0, 0, 0, 0, 0, 3, '', 'T', '-', current_date + 30, 'F', 'T'),
