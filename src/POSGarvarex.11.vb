@@ -122,7 +122,7 @@ Partial Public Class POSGarvarex
                 Dim hargaDisc As Decimal = CDec(DataGridView1.Item(2, a1).Value)
                 Dim totaldsc As Decimal = CDec(DataGridView1.Item(6, a1).Value)
                 Dim hargaE As Decimal = CDec(DataGridView1.Item(12, a1).Value)
-                Dim hAver As Decimal = CDec(DataGridView1.Item(7, a1).Value)
+                Dim hAver As Decimal = If([var].isMcash = 1, 0, CDec(DataGridView1.Item(7, a1).Value))
                 cmdDetail.Parameters.AddWithValue("@NOTA", [var].nota)
                 cmdDetail.Parameters.AddWithValue("@TGL", Date.Now.ToString("yyyyMMdd"))
                 cmdDetail.Parameters.AddWithValue("@BARA", DataGridView1.Item(0, a1).Value)
@@ -135,7 +135,7 @@ Partial Public Class POSGarvarex
                 cmdDetail.Parameters.AddWithValue("@HARGAE", hargaE)
 
                 If [var].isMcash = 1 Then
-                    cmdDetail.Parameters.AddWithValue("@HAVER", hAver)
+                    cmdDetail.Parameters.AddWithValue("@HAVER", Trim(DataGridView1.Item(7, a1).Value))
                 Else
                     cmdDetail.Parameters.AddWithValue("@HAVER", hAver)
                 End If

@@ -35,6 +35,32 @@ Public Class PartnerTests
     End Sub
 
     <Fact>
+    Public Sub McashBillIsSoldByDebitCard()
+        Ui(Sub()
+               NewSale()
+               Dim nota = Pos.stripNota.Text
+               Dim elbBefore As Integer = Sql("select count(*)::int from elb where trxid='TRX001'").Rows(0)(0)
+               Mitra(0, "MC001")
+               Pos.btnBayar.PerformClick()
+               Press("txtVoucher")
+               Pos.txtTunai.Text = ""
+               Press("txtTunai")
+               Press("txtKdebet")
+               Pos.txtNoKartu.Text = "5555"
+               Press("txtNoKartu")
+               Pos.cmbEdc.Text = "BRI"
+               Press("cmbEdc")
+               Press("txtNamaPemilik")
+               Pos.txtApproval.Text = "OK1"
+               Press("txtApproval")
+               AwaitResult()
+               Assert.Equal(25000, Sql("select ndebet::int from sang where nota=?", nota).Rows(0)(0))
+               Assert.Equal("TAGIHAN MCASH MC001", Sql("select haver from tbill where nota=?", nota).Rows(0)(0))
+               Assert.Equal(elbBefore + 1, Sql("select count(*)::int from elb where trxid='TRX001'").Rows(0)(0))
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AlterraPulsaBillIsSoldWithDetailOnReceipt()
         Ui(Sub()
                NewSale()
