@@ -218,4 +218,12 @@ Module Helpers
         Return figures
     End Function
 
+    ''' <summary>
+    ''' The newest print job in the spool folder.
+    ''' </summary>
+    Public Function LastJob() As String
+        Dim spool = Environment.GetEnvironmentVariable("RAWPRINT_SPOOL")
+        Return IO.File.ReadAllText(IO.Directory.GetFiles(spool).OrderBy(Function(f) f).Last(), Text.Encoding.GetEncoding(28591))
+    End Function
+
 End Module

@@ -1,11 +1,6 @@
 <Collection("register")>
 Public Class NotesTests
 
-    Private Function LastJob() As String
-        Dim spool = Environment.GetEnvironmentVariable("RAWPRINT_SPOOL")
-        Return IO.File.ReadAllText(IO.Directory.GetFiles(spool).OrderBy(Function(f) f).Last(), Text.Encoding.GetEncoding(28591))
-    End Function
-
     Private Function SavedSale() As String
         NewSale()
         Dim nota = Pos.stripNota.Text

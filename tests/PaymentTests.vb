@@ -2,11 +2,6 @@
 Public Class PaymentTests
 
 
-    Private Function Receipt(nota As String) As String
-        Dim spool = Environment.GetEnvironmentVariable("RAWPRINT_SPOOL")
-        Return IO.File.ReadAllText(IO.Directory.GetFiles(spool).OrderBy(Function(f) f).Last(), Text.Encoding.GetEncoding(28591))
-    End Function
-
     <Fact>
     Public Sub CashWithVoucherAndDonationIsSavedPostedPrinted()
         Ui(Sub()
@@ -32,7 +27,7 @@ Public Class PaymentTests
                Assert.Equal("T", h("posting"))
                Assert.Equal(2, Sql("select count(*)::int from tbill where nota=?", nota).Rows(0)(0))
                Assert.Contains("<Voucher></Voucher>", New Net.WebClient().DownloadString("http://127.0.0.1:58080/voucher?noseri=V002"))
-               Dim struk = Receipt(nota)
+               Dim struk = LastJob()
                Assert.Contains(nota, struk)
                Assert.Matches("Donasi +50", struk)
                Assert.Matches("Voucher +5\.000", struk)
@@ -105,7 +100,7 @@ Public Class PaymentTests
                Assert.Equal("T", Sql("select lvoid from sang where nota=?", nota).Rows(0)(0))
                Assert.Equal(1, Sql("select count(*)::int from bjl where nota=?", nota).Rows(0)(0))
                Assert.Equal(1, Sql("select count(*)::int from log where memo like 'Pembatalan:8991001%' and spv='spv01'").Rows(0)(0))
-               Assert.Contains("VOID", Receipt(nota))
+               Assert.Contains("VOID", LastJob())
            End Sub)
     End Sub
 

@@ -3,11 +3,6 @@ Public Class TillTests
 
     Private ReadOnly today As String = DateTime.Now.ToString("yyyyMMdd")
 
-    Private Function LastJob() As String
-        Dim spool = Environment.GetEnvironmentVariable("RAWPRINT_SPOOL")
-        Return IO.File.ReadAllText(IO.Directory.GetFiles(spool).OrderBy(Function(f) f).Last(), Text.Encoding.GetEncoding(28591))
-    End Function
-
     <Fact>
     Public Sub SupervisorOpensTillThenCashierCanSell()
         Ui(Sub()
