@@ -355,6 +355,10 @@ Partial Public Class POSGarvarex
 
                     End If
 gagal:
+                    id_trx = json_telkomsel("data")("transaction_id")
+                    nominal = var.subTotal
+                    oc = json_telkomsel("data")("order_id")
+                    msg = var.resultAltera
 
                 ElseIf var.alteraJns = 3 Then
                     Dim requestTelkomsel As HttpWebRequest
@@ -404,6 +408,10 @@ gagal:
 
 
                     End If
+                    id_trx = json_telkomsel("data")("transaction_id")
+                    nominal = var.subTotal
+                    oc = json_telkomsel("data")("order_id")
+                    msg = var.resultAltera
                 End If
 
                 MsgBox(id_trx & nominal & oc & msg & datein & lokasi)

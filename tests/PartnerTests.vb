@@ -61,7 +61,7 @@ Public Class PartnerTests
     End Sub
 
     <Fact>
-    Public Sub AlterraPulsaBillIsSoldWithDetailOnReceipt()
+    Public Sub AlterraPulsaAndPdamBillsAreSoldAndRecorded()
         Ui(Sub()
                NewSale()
                Dim nota = Pos.stripNota.Text
@@ -70,6 +70,12 @@ Public Class PartnerTests
                PayCash("52000")
                Assert.Contains("Order Id = ORD-A1", CStr(Sql("select trxmsg from sang where nota=?", nota).Rows(0)(0)))
                Assert.Equal(1, Sql("select count(*)::int from alterra where trxid='ALT1' and trxreff='ORD-A1'").Rows(0)(0))
+
+               ' PDAM records its transaction too.
+               NewSale()
+               Mitra(2, "ALT2")
+               PayCash("85000")
+               Assert.Equal(1, Sql("select count(*)::int from alterra where trxid='ALT2' and trxreff='ORD-A2'").Rows(0)(0))
            End Sub)
     End Sub
 
