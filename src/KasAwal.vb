@@ -13,24 +13,13 @@ Public Class KasAwal
                 Exit Sub
             End If
 
-            Dim cmdKasir As New OdbcCommand("SELECT * FROM KASIR WHERE USERID=?", Init.con)
-            cmdKasir.Parameters.AddWithValue("@USERID", txtUserid.Text)
-            Dim dtKasir As New DataTable
-            Dim adpKasir As New OdbcDataAdapter(cmdKasir)
-            adpKasir.Fill(dtKasir)
-            If dtKasir.Rows.Count = 0 Then
+            If Init.ambil("SELECT * FROM KASIR WHERE USERID=?", txtUserid.Text).Rows.Count = 0 Then
                 MsgBox("User id Kasir Tidak Ditemukan")
                 Exit Sub
             End If
 
             ' One opening per cashier and day; btnBaru reads this row by USERID and TGL.
-            Dim cmdCek As New OdbcCommand("SELECT * FROM DRAWER WHERE USERID=? AND TGL=?", Init.con)
-            cmdCek.Parameters.AddWithValue("@USERID", txtUserid.Text)
-            cmdCek.Parameters.AddWithValue("@TGL", DateTime.Now.ToString("yyyyMMdd"))
-            Dim dtCek As New DataTable
-            Dim adpCek As New OdbcDataAdapter(cmdCek)
-            adpCek.Fill(dtCek)
-            If dtCek.Rows.Count > 0 Then
+            If Init.ambil("SELECT * FROM DRAWER WHERE USERID=? AND TGL=?", txtUserid.Text, DateTime.Now.ToString("yyyyMMdd")).Rows.Count > 0 Then
                 MsgBox("Kasir Sudah Kas Awal Hari Ini")
                 Exit Sub
             End If

@@ -51,16 +51,37 @@ Public Class NotaKaryawan
             cmdHeader.Transaction = trans
             cmdHeader.CommandType = CommandType.StoredProcedure
             cmdHeader.CommandText = "{call itera_psSANG(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"
-            For Each p As Object() In {({"@NOTA", POSGarvarex.var.nota}), ({"@TGL", DateTime.Today}), ({"@JAMD", TimeOfDay & ""}),
-                                       ({"@USERID", Init.userid}), ({"@STOTAL", total}), ({"@DCARD", 0}), ({"@NDCARD", 0}), ({"@NVOC", 0}),
-                                       ({"@GTOTAL", total}), ({"@NTUNAI", 0}), ({"@NDEBET", 0}), ({"@NKREDIT", 0}), ({"@NKEMBALI", 0}),
-                                       ({"@NOCARD1", "-"}), ({"@NMCARD1", "-"}), ({"@JNCARD1", "-"}), ({"@APPR1", "-"}),
-                                       ({"@NOCARD2", "-"}), ({"@NMCARD2", "-"}), ({"@JNCARD2", "-"}), ({"@APPR2", "-"}),
-                                       ({"@NPIUTANG", total}), ({"@KODE", txtKode.Text}), ({"@LVOID", "F"}), ({"@NPB", 0}),
-                                       ({"@LOK", POSGarvarex.var.lok}), ({"@STOTALP", 0}), ({"@TRXMSG", "-"}), ({"@PROMOTM", "F"}),
-                                       ({"@NOHP", "-"}), ({"@EMAIL", "-"})}
-                cmdHeader.Parameters.AddWithValue(p(0), p(1))
-            Next
+            cmdHeader.Parameters.AddWithValue("@NOTA", POSGarvarex.var.nota)
+            cmdHeader.Parameters.AddWithValue("@TGL", DateTime.Today)
+            cmdHeader.Parameters.AddWithValue("@JAMD", TimeOfDay & "")
+            cmdHeader.Parameters.AddWithValue("@USERID", Init.userid)
+            cmdHeader.Parameters.AddWithValue("@STOTAL", total)
+            cmdHeader.Parameters.AddWithValue("@DCARD", 0)
+            cmdHeader.Parameters.AddWithValue("@NDCARD", 0)
+            cmdHeader.Parameters.AddWithValue("@NVOC", 0)
+            cmdHeader.Parameters.AddWithValue("@GTOTAL", total)
+            cmdHeader.Parameters.AddWithValue("@NTUNAI", 0)
+            cmdHeader.Parameters.AddWithValue("@NDEBET", 0)
+            cmdHeader.Parameters.AddWithValue("@NKREDIT", 0)
+            cmdHeader.Parameters.AddWithValue("@NKEMBALI", 0)
+            cmdHeader.Parameters.AddWithValue("@NOCARD1", "-")
+            cmdHeader.Parameters.AddWithValue("@NMCARD1", "-")
+            cmdHeader.Parameters.AddWithValue("@JNCARD1", "-")
+            cmdHeader.Parameters.AddWithValue("@APPR1", "-")
+            cmdHeader.Parameters.AddWithValue("@NOCARD2", "-")
+            cmdHeader.Parameters.AddWithValue("@NMCARD2", "-")
+            cmdHeader.Parameters.AddWithValue("@JNCARD2", "-")
+            cmdHeader.Parameters.AddWithValue("@APPR2", "-")
+            cmdHeader.Parameters.AddWithValue("@NPIUTANG", total)
+            cmdHeader.Parameters.AddWithValue("@KODE", txtKode.Text)
+            cmdHeader.Parameters.AddWithValue("@LVOID", "F")
+            cmdHeader.Parameters.AddWithValue("@NPB", 0)
+            cmdHeader.Parameters.AddWithValue("@LOK", POSGarvarex.var.lok)
+            cmdHeader.Parameters.AddWithValue("@STOTALP", 0)
+            cmdHeader.Parameters.AddWithValue("@TRXMSG", "-")
+            cmdHeader.Parameters.AddWithValue("@PROMOTM", "F")
+            cmdHeader.Parameters.AddWithValue("@NOHP", "-")
+            cmdHeader.Parameters.AddWithValue("@EMAIL", "-")
             cmdDetail.ExecuteNonQuery()
             cmdHeader.ExecuteNonQuery()
             trans.Commit()
