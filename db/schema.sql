@@ -1,5 +1,6 @@
 -- Tables, view and procedures the register reads and calls, in PostgreSQL.
 -- Procedures are functions called through ODBC's {call ...}; parameters follow the program's order.
+-- Money and quantity parameters are float8: the program sends them as Integer, Decimal or Double.
 
 CREATE TABLE kasir (userid varchar(20) PRIMARY KEY, pass0 varchar(64) NOT NULL, posisi integer NOT NULL,
   login char(1) NOT NULL DEFAULT 'F', nlog varchar(5) NOT NULL DEFAULT '0');
@@ -45,34 +46,34 @@ CREATE FUNCTION getdate() RETURNS timestamp LANGUAGE sql AS $$ SELECT localtimes
 CREATE FUNCTION cylaro_createuser(xuserid text, xnposisi integer, pass text) RETURNS void LANGUAGE sql AS
 $$ INSERT INTO kasir (userid, pass0, posisi, login, nlog) VALUES (xuserid, pass, xnposisi, 'F', '0') $$;
 
-CREATE FUNCTION splog(xkasir text, xspv text, xtgl timestamp, xjam text, xmemo text, xjns integer, xnilai numeric)
+CREATE FUNCTION splog(xkasir text, xspv text, xtgl timestamp, xjam text, xmemo text, xjns integer, xnilai float8)
 RETURNS void LANGUAGE sql AS
 $$ INSERT INTO log (kasir, spv, tgl, jam, memo, jns, nilai) VALUES (xkasir, xspv, xtgl, xjam, xmemo, xjns, xnilai) $$;
 
-CREATE FUNCTION itera_pstbill(xnota text, xtgl timestamp, xbara text, xnama text, xqty numeric, xsatuan text,
-  xharga numeric, xdisc numeric, xtotal numeric, xhargae numeric, xhaver text, xtotale numeric, xlkbp text,
+CREATE FUNCTION itera_pstbill(xnota text, xtgl timestamp, xbara text, xnama text, xqty float8, xsatuan text,
+  xharga float8, xdisc float8, xtotal float8, xhargae float8, xhaver text, xtotale float8, xlkbp text,
   xbara1 text, xsnv text, xtimbang text, xurut integer) RETURNS void LANGUAGE sql AS
 $$ INSERT INTO tbill VALUES (xnota, xtgl, xbara, xnama, xqty, xsatuan, xharga, xdisc, xtotal, xhargae, xhaver,
   xtotale, xlkbp, xbara1, xsnv, xtimbang, xurut) $$;
 
-CREATE FUNCTION itera_pssang(xnota text, xtgl timestamp, xjamd text, xuserid text, xstotal numeric, xdcard numeric,
-  xndcard numeric, xnvoc numeric, xgtotal numeric, xntunai numeric, xndebet numeric, xnkredit numeric,
-  xnkembali numeric, xnocard1 text, xnmcard1 text, xjncard1 text, xappr1 text, xnocard2 text, xnmcard2 text,
-  xjncard2 text, xappr2 text, xnpiutang numeric, xkode text, xlvoid text, xnpb numeric, xlok text,
-  xstotalp numeric, xtrxmsg text, xpromotm text, xnohp text, xemail text) RETURNS void LANGUAGE sql AS
+CREATE FUNCTION itera_pssang(xnota text, xtgl timestamp, xjamd text, xuserid text, xstotal float8, xdcard float8,
+  xndcard float8, xnvoc float8, xgtotal float8, xntunai float8, xndebet float8, xnkredit float8,
+  xnkembali float8, xnocard1 text, xnmcard1 text, xjncard1 text, xappr1 text, xnocard2 text, xnmcard2 text,
+  xjncard2 text, xappr2 text, xnpiutang float8, xkode text, xlvoid text, xnpb float8, xlok text,
+  xstotalp float8, xtrxmsg text, xpromotm text, xnohp text, xemail text) RETURNS void LANGUAGE sql AS
 $$ INSERT INTO sang VALUES (xnota, xtgl, xjamd, xuserid, xstotal, xdcard, xndcard, xnvoc, xgtotal, xntunai,
   xndebet, xnkredit, xnkembali, xnocard1, xnmcard1, xjncard1, xappr1, xnocard2, xnmcard2, xjncard2, xappr2,
   xnpiutang, xkode, xlvoid, xnpb, xlok, xstotalp, xtrxmsg, xpromotm, xnohp, xemail) $$;
 
-CREATE FUNCTION psbjl(xbara text, xqty numeric, xbruto numeric, xnetto numeric, xuserid text, xtgl timestamp,
-  xbara1 text, xzqty numeric, xaver text, xnota text, xkode text) RETURNS void LANGUAGE sql AS
+CREATE FUNCTION psbjl(xbara text, xqty float8, xbruto float8, xnetto float8, xuserid text, xtgl timestamp,
+  xbara1 text, xzqty float8, xaver text, xnota text, xkode text) RETURNS void LANGUAGE sql AS
 $$ INSERT INTO bjl VALUES (xbara, xqty, xbruto, xnetto, xuserid, xtgl, xbara1, xzqty, xaver, xnota, xkode) $$;
 
-CREATE FUNCTION pselb(xtrxid text, xtrxhrg numeric, xtrxreff text, xtrxmsg text, xtrxoc text, xtrxdate timestamp,
+CREATE FUNCTION pselb(xtrxid text, xtrxhrg float8, xtrxreff text, xtrxmsg text, xtrxoc text, xtrxdate timestamp,
   xtrxlok text, xtrxkasir text) RETURNS void LANGUAGE sql AS
 $$ INSERT INTO elb VALUES (xtrxid, xtrxhrg, xtrxreff, xtrxmsg, xtrxoc, xtrxdate, xtrxlok, xtrxkasir) $$;
 
-CREATE FUNCTION psalterra(xtrxid text, xtrxhrg numeric, xtrxreff text, xtrxmsg text, xtrxoc text, xtrxdate timestamp,
+CREATE FUNCTION psalterra(xtrxid text, xtrxhrg float8, xtrxreff text, xtrxmsg text, xtrxoc text, xtrxdate timestamp,
   xtrxlok text, xtrxkasir text) RETURNS void LANGUAGE sql AS
 $$ INSERT INTO alterra VALUES (xtrxid, xtrxhrg, xtrxreff, xtrxmsg, xtrxoc, xtrxdate, xtrxlok, xtrxkasir) $$;
 

@@ -26,17 +26,22 @@ Partial Public Class POSGarvarex
 
     End Sub
 
+    ''' <summary>
+    ''' Prints nothing for a receipt that was never saved, so the completion handlers still reach standBy.
+    ''' </summary>
     Sub printTunai(nota As String)
-        mdlprint.RawPrinter.PrintRaw(PD.PrinterSettings.PrinterName, struk(nota, ""))
+        Dim teks As String = struk(nota, "")
+        If teks <> "" Then mdlprint.RawPrinter.PrintRaw(PD.PrinterSettings.PrinterName, teks)
     End Sub
 
     Sub printVoid(nota As String)
-        mdlprint.RawPrinter.PrintRaw(PD.PrinterSettings.PrinterName, struk(nota, "*** VOID / RETUR ***"))
+        Dim teks As String = struk(nota, "*** VOID / RETUR ***")
+        If teks <> "" Then mdlprint.RawPrinter.PrintRaw(PD.PrinterSettings.PrinterName, teks)
     End Sub
 
     ''' <summary>
     ''' Receipt text of a saved receipt, read from its header (SANG) and lines (TBILL); judul, when
-    ''' given, is printed under the receipt number.
+    ''' given, is printed under the receipt number; empty when the receipt is not in SANG.
     ''' </summary>
     Function struk(nota As String, judul As String) As String
         Dim cmdH As New OdbcCommand("SELECT * FROM SANG WHERE NOTA=?", con)
@@ -44,9 +49,7 @@ Partial Public Class POSGarvarex
         Dim dtH As New DataTable
         Dim adpH As New OdbcDataAdapter(cmdH)
         adpH.Fill(dtH)
-        If dtH.Rows.Count = 0 Then
-            Throw New Exception("Nota " & nota & " tidak ditemukan")
-        End If
+        If dtH.Rows.Count = 0 Then Return ""
         Dim h As DataRow = dtH.Rows(0)
         Dim cmdD As New OdbcCommand("SELECT * FROM TBILL WHERE NOTA=? ORDER BY URUT", con)
         cmdD.Parameters.AddWithValue("@NOTA", nota)

@@ -95,7 +95,7 @@ Public Class SaleTests
         Ui(Sub()
                Sql("delete from log where memo like 'Batal Transaksi:%'")
                NewSale()
-               Scan("8991001")
+               Scan("8991003")
                Scan("8991004")
                Dim g = Pos.DataGridView1
                g.EndEdit()
@@ -103,12 +103,13 @@ Public Class SaleTests
                Pause()
                Approve("spv01", "spv123")
                Pos.HAPUSToolStripMenuItem.PerformClick()
-               Assert.Equal(5000D, lorbetra.POSGarvarex.var.subTotalTop)
+               Assert.Equal(18000D, lorbetra.POSGarvarex.var.subTotalTop)
                Assert.Equal(1, Sql("select count(*)::int from log where memo like 'Batal Transaksi:8991004%' and spv='spv01'").Rows(0)(0))
 
                Approve("spv01", "spv123")
                Pos.btnBatal.PerformClick()
-               Assert.Equal(1, Sql("select count(*)::int from log where memo like 'Batal Transaksi:8991001%'").Rows(0)(0))
+               ' The DUS discount leaves a computed (Double) line total for the log.
+               Assert.Equal(1, Sql("select count(*)::int from log where memo like 'Batal Transaksi:8991003%' and nilai=18000").Rows(0)(0))
                Assert.True(Pos.btnBaru.Enabled)
                Assert.Equal(0, Pos.DataGridView1.Rows.Count - 1)
            End Sub)
