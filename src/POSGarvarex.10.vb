@@ -241,10 +241,13 @@ Partial Public Class POSGarvarex
                         responseTelkomsel = CType(requestTelkomsel.GetResponse(), HttpWebResponse)
                         readerTelkomsel = New StreamReader(responseTelkomsel.GetResponseStream)
                         json = readerTelkomsel.ReadToEnd
+                        readerTelkomsel.Close()
+                        responseTelkomsel.Close()
 
                     Catch ex As Exception
                         sendError(System.Reflection.MethodBase.GetCurrentMethod().Name & " | " & ex.Message)
                         MsgBox(ex.Message)
+                        Exit Sub
                     End Try
                     'parsing data hasil dari API ke json
                     Dim json_telkomsel As JObject
@@ -319,6 +322,8 @@ Partial Public Class POSGarvarex
                     reader = New StreamReader(response.GetResponseStream)
                     Dim json As String
                     json = reader.ReadToEnd
+                    reader.Close()
+                    response.Close()
 
 
                     'parsing data hasil dari API ke json
@@ -343,8 +348,8 @@ Partial Public Class POSGarvarex
                         "SN = " & var.serial_numberAltera & vbNewLine
                     Else
                         If response_telkomsel = "10" Then
-                            ' Code "10" jumps past the assignments, so var.resultAltera keeps
-                            ' whatever value it held before.
+                            ' Code "10" jumps past the assignments and saves no result text.
+                            var.resultAltera = ""
                             GoTo gagal
                         Else
 
@@ -371,6 +376,8 @@ gagal:
                     readerTelkomsel = New StreamReader(responseTelkomsel.GetResponseStream)
                     Dim json As String
                     json = readerTelkomsel.ReadToEnd
+                    readerTelkomsel.Close()
+                    responseTelkomsel.Close()
                     'parsing data hasil dari API ke json
                     Dim json_telkomsel As JObject
                     json_telkomsel = JObject.Parse(json)

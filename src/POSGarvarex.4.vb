@@ -390,6 +390,7 @@ Partial Public Class POSGarvarex
                 MsgBox("Tidak Terhubung Ke Server, Silahkan Cek Koneksi Ke server", MsgBoxStyle.Critical, "ERROR")
                 con.Close()
                 Me.Close()
+                Exit Sub
             End Try
 
             DataGridView1.EnableHeadersVisualStyles = False
@@ -589,6 +590,7 @@ Partial Public Class POSGarvarex
         Catch ex As Exception
             Init.sendError(System.Reflection.MethodBase.GetCurrentMethod().Name & " | " & ex.Message)
             MsgBox(ex.Message)
+            con.Close()
         End Try
     End Sub
 
@@ -646,6 +648,7 @@ Partial Public Class POSGarvarex
                         Dim m2 As String = "select distinct edcname as edcname from edc"
                         cmd = New Odbc.OdbcCommand(m2, con)
                         Dim depname As OdbcDataReader = cmd.ExecuteReader()
+                        cmbEdc.Items.Clear()
                         If depname.HasRows = True Then
                             While depname.Read() = True
                                 cmbEdc.Items.Add(Trim(depname("EDCNAME")))

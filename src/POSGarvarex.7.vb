@@ -361,6 +361,7 @@ Partial Public Class POSGarvarex
                                                 If DataGridView1.Rows(e.RowIndex).Cells("QTY").Value = "" Then
                                                     DataGridView1.Rows(jj).Cells("QTY").Value = DataGridView1.Rows(jj).Cells("QTY").Value + 1
                                                     DataGridView1.Rows(jj).Cells("zqty").Value = DataGridView1.Rows(jj).Cells("QTY").Value * Trim(tbla.Rows(0).Item("QTY"))
+                                                    DataGridView1.Rows(e.RowIndex).Cells(0).Value = ""
                                                 Else
 
                                                     Dim iqty As Decimal
@@ -383,7 +384,6 @@ Partial Public Class POSGarvarex
                                                 lblSubTotalTop.Text = Format(Val(var.subTotalTop), "Rp, ###,###")
                                                 DataGridView1.Select()
                                                 SendKeys.Send("{UP}")
-                                                DataGridView1.Rows(e.RowIndex).Cells(0).Value = ""
                                                 Exit Sub
                                             End If
                                         End If

@@ -545,10 +545,13 @@ Partial Public Class POSGarvarex
                                 MsgBox("error: " & ex.Message)
 
                                 con.Close()
+                                ' Without its log entry the line stays, and the approval is used up.
+                                var.isTrue = 0
+                                Exit Sub
                             End Try
 
-                            ' The subtotal update and row removal run whether or not the log entry
-                            ' was committed.
+                            ' The subtotal update and row removal run once the log entry is
+                            ' committed.
                             var.subTotalTop = var.subTotalTop - DataGridView1.CurrentRow.Cells(6).Value
                             lblSubTotalTop.Text = Format(Val(var.subTotalTop), "Rp, ###,###")
 

@@ -239,11 +239,11 @@ Partial Public Class POSGarvarex
                 Init.sendError(System.Reflection.MethodInfo.GetCurrentMethod().Name + " | " + ex.Message)
                 MsgBox("error: " & ex.Message)
                 Try
-                    ' Roll back the transaction.
-                    transPenjualan.Rollback()
                     ' Posting failed after saving, so the cashier is asked to note the receipt
                     ' number for follow-up.
                     MsgBox("Error gagal Proses Prosedur, Silahkan Catat No Nota dan Hubungi IT", MsgBoxStyle.Critical, "ERROR")
+                    ' Roll back the transaction.
+                    transPenjualan.Rollback()
                 Catch exRollback As Exception
 
                 End Try
