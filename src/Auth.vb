@@ -156,7 +156,6 @@ Public Class Auth
 
         End If
 
-        var.is_newUser = 0
     End Sub
 
     Private Sub txtUserId_KeyDown(sender As Object, e As KeyEventArgs) Handles txtUserId.KeyDown
@@ -191,6 +190,7 @@ Public Class Auth
     End Sub
 
     Private Sub Auth_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
+        var.is_newUser = 0
         txtUserId.Focus()
         txtUserId.Text = ""
         txtPassword.Text = ""

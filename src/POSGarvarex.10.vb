@@ -593,6 +593,7 @@ gagal:
                 cini.ExecuteNonQuery()
 
                 TransTunai.Commit()
+                e.Result = True
 
                 con.Close()
 
@@ -617,6 +618,8 @@ gagal:
         Catch ex As Exception
             sendError(System.Reflection.MethodBase.GetCurrentMethod().Name & " | " & ex.Message)
             MsgBox(ex.Message)
+        Finally
+            con.Close()
         End Try
 
     End Sub
@@ -630,14 +633,19 @@ gagal:
 
 
     ''' <summary>
-    ''' DoWork catches its own exceptions and leaves through Exit Sub on failure. This handler
-    ''' therefore also runs after a sale that was rolled back or never written.
+    ''' DoWork catches its own exceptions and leaves through Exit Sub on failure; it sets e.Result
+    ''' only once the sale is committed. A sale that was rolled back or never written is not
+    ''' printed, posted or shown as paid: the cashier cancels the payment and tries again.
     ''' </summary>
     Private Sub mainTunaiBW_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles mainTunaiBW.RunWorkerCompleted
 
         Try
 
             loadingForm.Close()
+            If e.Result Is Nothing Then
+                btnBatalBayar.Enabled = True
+                Exit Sub
+            End If
             Dim ukurankertas As New Drawing.Printing.PaperSize("My Envelope", 250, 3000)
             ' The receipt is printed before the receipt number is posted and before var.nota is
             ' cleared below.

@@ -242,6 +242,7 @@ Partial Public Class POSGarvarex
                 cmdDetail.ExecuteNonQuery()
                 cmdPenj.ExecuteNonQuery()
                 OdbTransaction.Commit()
+                e.Result = True
                 con.Close()
             Catch ex As Exception
                 sendError("" & System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
@@ -259,6 +260,8 @@ Partial Public Class POSGarvarex
         Catch ex As Exception
             sendError("" & System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
             MsgBox(ex.Message)
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -270,6 +273,11 @@ Partial Public Class POSGarvarex
         Try
 
             loadingForm.Close()
+            ' A sale that was not saved is not printed, posted or shown as paid.
+            If e.Result Is Nothing Then
+                btnBatalBayar.Enabled = True
+                Exit Sub
+            End If
             ' Create new paper size.
             Dim paperSize As New System.Drawing.Printing.PaperSize("My Envelope", 250, 3000)
             printTunai(Trim([var].nota))
@@ -320,6 +328,11 @@ Partial Public Class POSGarvarex
 
             If cell.Selected And cell.Value <> "" Then
                 cell.ReadOnly = True
+            End If
+
+            ' The item's pack size, which the end of a QTY or DISC edit multiplies by the row's QTY.
+            If (e.ColumnIndex = 2 Or e.ColumnIndex = 5) And Val(row.Cells("qty").Value) > 0 Then
+                row.Cells("zqty").Tag = row.Cells("zqty").Value / row.Cells("qty").Value
             End If
 
             If cell.Value <> "?" Then

@@ -77,6 +77,8 @@ Partial Public Class POSGarvarex
                         conP.Close()
                     End Try
                 Catch ex2 As Exception
+                    Init.sendError(System.Reflection.MethodBase.GetCurrentMethod().Name + " | NOTA: " + prNo + " " + ex2.Message)
+                    MsgBox("Penjualan berhasil masuk. Error Proses Prosedur, Silahkan Catat No Nota dan Hubungi IT", MsgBoxStyle.Critical, "ERROR")
                 End Try
                 con.Close()
             End Try

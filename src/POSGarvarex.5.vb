@@ -50,8 +50,9 @@ Partial Public Class POSGarvarex
             txtVoucher.Focus()
 
             ' The subtotal is reset from subTotalTop on every payment start, which drops any value
-            ' left from an earlier attempt.
+            ' left from an earlier attempt, and so is the donation.
             var.subTotal = var.subTotalTop
+            var.donasi = 0
             txtSubTotal.Text = var.subTotal
             txtDiscount.Text = var.discount
         Catch ex As Exception
@@ -226,10 +227,10 @@ Partial Public Class POSGarvarex
                                 ' below and shows the connection message.
                                 Dim currentDate As Date = (DateTime.Now.ToString("yyyy-MM-dd"))
                                 If validdate >= currentDate Then
-                                    ' var.total is not recalculated here. It subtracts var.voucher
-                                    ' only when Enter is pressed on an empty voucher box, so the
-                                    ' cash box still shows the total from before this voucher.
+                                    ' The total takes this voucher off at once, so the cash box
+                                    ' shows what is left to pay.
                                     var.voucher = var.voucher + nilai
+                                    var.total = var.subTotal + var.donasi - var.voucher
                                     txtTunai.Enabled = True
                                     txtTunai.Text = var.total
                                     Dim numbers As Integer = Convert.ToInt32(var.voucher)
@@ -526,7 +527,7 @@ Partial Public Class POSGarvarex
                                 nmCard2 = "-"
                                 jnCard2 = "-"
                                 appr2 = "-"
-                                kdebet = "0"
+                                kkredit = "0"
                                 noCard1 = txtNoKartu.Text
                                 nmCard1 = txtNamaPemilik.Text
                                 jnCard1 = cmbEdc.Text

@@ -133,11 +133,11 @@ Partial Public Class POSGarvarex
 
                             If DataGridView1.Rows.Count > 0 Then
                                 For jj = 0 To DataGridView1.Rows.Count - 1
-                                    ' Every grid row is compared, including the row just scanned,
-                                    ' since its Cells(0) still holds this barcode. The branch
+                                    ' Every other grid row is compared; the row just scanned still
+                                    ' holds this barcode and is not merged into itself. The branch
                                     ' taken depends on var.isPromo as it stands from the last row
                                     ' added, not on this item's JPROMO.
-                                    If barcode = DataGridView1.Rows(jj).Cells(0).Value Then
+                                    If jj <> e.RowIndex AndAlso barcode = DataGridView1.Rows(jj).Cells(0).Value Then
                                         'Row Too
 
 
@@ -307,11 +307,12 @@ Partial Public Class POSGarvarex
                                                 End If
 
                                             ElseIf var.isPromo = "-" Then
-                                                ' Once the matched row has reached its MAXQ, this
-                                                ' scan is not merged. It becomes a new row with MAXQ
-                                                ' 1000, and isFound makes it use the regular rounded
-                                                ' price when hbest is set and the unit is not DUS.
-                                                If DataGridView1.Rows(jj).Cells("QTY").Value = DataGridView1.Rows(jj).Cells("MAXQ").Value Then
+                                                ' Once the matched row has reached or passed its
+                                                ' MAXQ, this scan is not merged. It becomes a new row
+                                                ' with MAXQ 1000, and isFound makes it use the regular
+                                                ' rounded price when hbest is set and the unit is not
+                                                ' DUS.
+                                                If DataGridView1.Rows(jj).Cells("QTY").Value >= DataGridView1.Rows(jj).Cells("MAXQ").Value Then
                                                     resetMaxQ = 1000
                                                     isFound = 1
                                                 Else
@@ -675,9 +676,6 @@ Partial Public Class POSGarvarex
             If e.ColumnIndex = 5 Then
 
 
-                var.subTotalTop = var.subTotalTop - DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value
-
-
                 Dim bp As String
                 Dim bs As String
                 bp = DataGridView1.Rows(e.RowIndex).Cells(5).Value / 100
@@ -691,8 +689,9 @@ Partial Public Class POSGarvarex
                 ' 3000.
                 bt = DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value - Math.Round(hasil)
 
+                var.subTotalTop = var.subTotalTop - DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value
                 DataGridView1.Rows(e.RowIndex).Cells(6).Value = Math.Round(hasil)
-                DataGridView1.Rows(e.RowIndex).Cells("zqty").Value = DataGridView1.Rows(e.RowIndex).Cells("qty").Value * DataGridView1.Rows(e.RowIndex).Cells("zqty").Value
+                DataGridView1.Rows(e.RowIndex).Cells("zqty").Value = DataGridView1.Rows(e.RowIndex).Cells("qty").Value * DataGridView1.Rows(e.RowIndex).Cells("zqty").Tag
 
                 ' The subtotal is read back from TOTAL, so the new value only counts if Cells(6)
                 ' is the TOTAL cell.
@@ -710,8 +709,6 @@ Partial Public Class POSGarvarex
 
             If e.ColumnIndex = 2 Then
 
-                var.subTotalTop = var.subTotalTop - DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value
-
                 Dim bp As String
                 Dim bs As String
 
@@ -723,8 +720,9 @@ Partial Public Class POSGarvarex
                 ft = bs - (bs * bp)
 
                 ' A quantity edit changes TOTAL but not var.discount.
+                var.subTotalTop = var.subTotalTop - DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value
                 DataGridView1.Rows(e.RowIndex).Cells(6).Value = Math.Round(ft)
-                DataGridView1.Rows(e.RowIndex).Cells("zqty").Value = DataGridView1.Rows(e.RowIndex).Cells("qty").Value * DataGridView1.Rows(e.RowIndex).Cells("zqty").Value
+                DataGridView1.Rows(e.RowIndex).Cells("zqty").Value = DataGridView1.Rows(e.RowIndex).Cells("qty").Value * DataGridView1.Rows(e.RowIndex).Cells("zqty").Tag
 
                 var.subTotalTop = var.subTotalTop + DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value
                 lblSubTotalTop.Text = Format(Val(var.subTotalTop), "Rp, ###,###")
@@ -735,8 +733,6 @@ Partial Public Class POSGarvarex
             End If
 
             If e.ColumnIndex = 4 Then
-
-                var.subTotalTop = var.subTotalTop - DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value
 
                 Dim bp As String
                 Dim bs As String
@@ -750,6 +746,7 @@ Partial Public Class POSGarvarex
                 ' Cells(11) keeps a copy of the price that was entered. Unlike the discount edit,
                 ' TOTAL here is not rounded.
                 DataGridView1.Rows(e.RowIndex).Cells(11).Value = DataGridView1.Rows(e.RowIndex).Cells(4).Value
+                var.subTotalTop = var.subTotalTop - DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value
                 DataGridView1.Rows(e.RowIndex).Cells(6).Value = (hasil)
 
                 var.subTotalTop = var.subTotalTop + DataGridView1.Rows(e.RowIndex).Cells("TOTAL").Value
@@ -763,7 +760,8 @@ Partial Public Class POSGarvarex
 
         Catch ex As Exception
             ' Exceptions are logged with the method name and shown, so the grid stays usable. Cell
-            ' and subtotal changes made before the failure are kept.
+            ' changes made before the failure are kept; an edit of columns 2, 4 or 5 that fails
+            ' leaves TOTAL and the subtotal as they were.
             Init.sendError(System.Reflection.MethodBase.GetCurrentMethod().Name & " | " & ex.Message)
             MsgBox(ex.Message)
         End Try

@@ -309,6 +309,8 @@ Partial Public Class POSGarvarex
                 If row.IsNewRow Then
                     Continue For
                 End If
+                ' A row that fails to reprice keeps its TOTAL, so the subtotal goes back to this.
+                Dim awal As Decimal = var.subTotalTop
                 Try
 
                     Dim q As New OdbcCommand("select * from V_SKSR where AKTIF='T' and bara1=?", con)
@@ -395,7 +397,9 @@ Partial Public Class POSGarvarex
                     var.subTotalTop = var.subTotalTop + row.Cells("TOTAL").Value
                     lblSubTotalTop.Text = Format(Val(var.subTotalTop), "Rp, ###,###")
 
-                Catch
+                Catch ex As Exception
+                    var.subTotalTop = awal
+                    Init.sendError(Reflection.MethodBase.GetCurrentMethod().Name & " | " & ex.Message)
                     MsgBox("error")
                 End Try
 

@@ -200,6 +200,7 @@ Partial Public Class POSGarvarex
                 tbillData.ExecuteNonQuery()
                 logData.ExecuteNonQuery()
                 trans.Commit()
+                e.Result = True
                 trans.Dispose()
                 con.Close()
             Catch ex As Exception
@@ -253,6 +254,8 @@ Partial Public Class POSGarvarex
         Catch ex As Exception
             Init.sendError(System.Reflection.MethodInfo.GetCurrentMethod().Name + " | " + ex.Message)
             MsgBox(ex.Message)
+        Finally
+            con.Close()
         End Try
 
     End Sub
@@ -263,11 +266,12 @@ Partial Public Class POSGarvarex
     End Sub
 
     ''' <summary>
-    ''' DoWork catches every exception itself, so this handler always runs: the drawer opens and the
-    ''' void receipt prints even when saving or posting failed.
+    ''' DoWork catches every exception itself and sets e.Result once the void is saved; only then
+    ''' does the drawer open and the void receipt print, even when posting failed.
     ''' </summary>
     Private Sub voidBW_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles voidBW.RunWorkerCompleted
         Try
+            If e.Result Is Nothing Then Exit Sub
             OpenCashdrawer()
             printVoid(var.nota)
             Result.lblTotal.Text = Format(Val(var.subTotal), "Rp, ###,###")

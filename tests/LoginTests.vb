@@ -35,9 +35,17 @@ Public Class LoginTests
                                                l.btnUserBaru.PerformClick()
                                                l.Close()
                                            End Sub)
-               Approve("spv01", "spv123")
+               ' The supervisor mistypes once and retries on the same dialog.
+               OnDialog(Of lorbetra.Auth)(Sub(a)
+                                              a.txtUserId.Text = "spv01"
+                                              a.txtPassword.Text = "salah"
+                                              a.btnProses.PerformClick()
+                                              a.txtUserId.Text = "spv01"
+                                              a.txtPassword.Text = "spv123"
+                                              a.btnProses.PerformClick()
+                                          End Sub)
                Pos.btnLogIn.PerformClick()
-               Assert.Contains("User Berhasil DiBuat", Messages)
+               Assert.Equal({"ops salah", "User Berhasil DiBuat"}, Messages)
                Dim row = Sql("select posisi, login, pass0 from kasir where userid='baru01'").Rows(0)
                Assert.Equal(9, row("posisi"))
                Assert.Equal(lorbetra.Init.md5("rahasia"), row("pass0"))

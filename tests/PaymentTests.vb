@@ -34,6 +34,23 @@ Public Class PaymentTests
            End Sub)
     End Sub
 
+    Private Sub PayByCard(debit As Boolean)
+        Pos.btnBayar.PerformClick()
+        Press("txtVoucher")
+        Pos.txtTunai.Text = ""
+        Press("txtTunai")
+        If Not debit Then Pos.txtKdebet.Text = ""
+        Press("txtKdebet")
+        If Not debit Then Press("txtKkredit")
+        Pos.txtNoKartu.Text = "4111222233334444"
+        Press("txtNoKartu")
+        Pos.cmbEdc.Text = "BCA"
+        Press("cmbEdc")
+        Press("txtNamaPemilik")
+        Pos.txtApproval.Text = "AP77"
+        Press("txtApproval")
+    End Sub
+
     <Fact>
     Public Sub DebitCardPaymentSavesCardFields()
         Ui(Sub()
@@ -41,21 +58,50 @@ Public Class PaymentTests
                Dim nota = Pos.stripNota.Text
                Scan("8991001")
                Scan("8991004")
-               Pos.btnBayar.PerformClick()
-               Press("txtVoucher")
-               Pos.txtTunai.Text = ""
-               Press("txtTunai")
-               Press("txtKdebet")
-               Pos.txtNoKartu.Text = "4111222233334444"
-               Press("txtNoKartu")
-               Pos.cmbEdc.Text = "BCA"
-               Press("cmbEdc")
-               Press("txtNamaPemilik")
-               Pos.txtApproval.Text = "AP77"
-               Press("txtApproval")
+               PayByCard(True)
                AwaitResult()
                Dim h = Sql("select ndebet::int, nkredit::int, ntunai::int, nocard1, jncard1, appr1 from sang where nota=?", nota).Rows(0)
                Assert.Equal({"15000", "0", "0", "4111222233334444", "BCA", "AP77"}, h.ItemArray.Select(Function(x) x.ToString()).ToArray())
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnsavedSaleIsNotPrintedPostedOrShownAsPaid()
+        Ui(Sub()
+               NewSale()
+               Dim nota = Pos.stripNota.Text
+               Scan("8991001")
+               ' The receipt number is already taken, so saving the sale fails and rolls back.
+               Sql("insert into sang (nota, userid, lvoid, posting) values (?, 'kasir01', 'F', 'F')", nota)
+               Dim shown = 0
+               OnDialog(Of lorbetra.Result)(Sub(r)
+                                                shown += 1
+                                                r.Close()
+                                            End Sub)
+               For Each credit In {False, True}
+                   If credit Then
+                       PayByCard(False)
+                   Else
+                       Pos.btnBayar.PerformClick()
+                       Press("txtVoucher")
+                       Pos.txtTunai.Text = "5000"
+                       Press("txtTunai")
+                   End If
+                   Pause(3000)
+                   Assert.Equal(0, shown)
+                   Assert.True(Pos.btnBatalBayar.Enabled)
+                   Pos.btnBatalBayar.PerformClick()
+               Next
+               Assert.Equal(2, Messages.Where(Function(m) m = "Error Transaksi Tidak Masuk di Penjualan, Silahkan Coba Lagi").Count)
+               Assert.Equal("F", Sql("select posting from sang where nota=?", nota).Rows(0)(0))
+
+               ' Once the number is free again the same sale saves, by debit card with no credit
+               ' left from the failed attempt.
+               Sql("delete from sang where nota=?", nota)
+               PayByCard(True)
+               Pause(5000)
+               Assert.Equal(1, shown)
+               Assert.Equal("T|5000|0", String.Join("|", Sql("select posting, ndebet::int, nkredit::int from sang where nota=?", nota).Rows(0).ItemArray))
            End Sub)
     End Sub
 
@@ -116,6 +162,8 @@ Public Class PaymentTests
                Next
                Assert.Equal({"Voucher Sudah Kadaluarsa", "No seri tidak ditemukan", "No Seri Sudah Dipakai"}, Messages)
                Assert.Equal(10000D, lorbetra.POSGarvarex.var.voucher)
+               ' The cash box shows what is left to pay once the voucher is taken.
+               Assert.Equal("55.000", Pos.txtTunai.Text)
            End Sub)
     End Sub
 

@@ -28,6 +28,16 @@ Public Class SaleTests
                Assert.Equal("8991001|SABUN MANDI|2|5000|10000", Line(0))
                Assert.Equal("8991002|KOPI SACHET|1|9000|9000", Line(1))
                Assert.Equal(19000D, lorbetra.POSGarvarex.var.subTotalTop)
+
+               ' A merge of 3 takes the promo row past its MAXQ of 3; a later scan is a new line at
+               ' the regular price.
+               Dim r = Pos.DataGridView1.Rows.Count - 1
+               Scan("3+", r)
+               Scan("8991002", r)
+               Scan("8991002")
+               Assert.Equal({"8991002|KOPI SACHET|4|9000|36000", "8991002|KOPI SACHET|1|10000|10000"},
+                            Enumerable.Range(0, Pos.DataGridView1.Rows.Count - 1).Select(AddressOf Line).Where(Function(l) l.StartsWith("8991002")).ToArray())
+               Assert.Equal(56000D, lorbetra.POSGarvarex.var.subTotalTop)
            End Sub)
     End Sub
 
@@ -75,7 +85,8 @@ Public Class SaleTests
     Public Sub QuantityChangeNeedsApprovalThenReprices()
         Ui(Sub()
                NewSale()
-               Scan("8991001")
+               Scan("2+")
+               Scan("8991001", 0)
                Approve("spv01", "spv123")
                Dim g = Pos.DataGridView1
                g.EndEdit()
@@ -86,7 +97,37 @@ Public Class SaleTests
                g.EndEdit()
                Pause()
                Assert.Equal("8991001|SABUN MANDI|3|5000|15000", Line(0))
+               Assert.Equal(3, CInt(g.Rows(0).Cells("zqty").Value))
                Assert.Equal(15000D, lorbetra.POSGarvarex.var.subTotalTop)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FailedDiscountEditAndRepriceKeepTheTotals()
+        Ui(Sub()
+               lorbetra.POSGarvarex.var.isPromo = Nothing
+               NewSale()
+               Scan("2+")
+               Scan("8991001", 0)
+               Dim g = Pos.DataGridView1
+               For Each disc In {"10", "x"}
+                   Approve("spv01", "spv123")
+                   g.EndEdit()
+                   g.CurrentCell = g.Rows(0).Cells(5)
+                   Pause()
+                   g.BeginEdit(True)
+                   g.EditingControl.Text = disc
+                   g.EndEdit()
+                   Pause()
+               Next
+               Assert.Equal("8991001|SABUN MANDI|2|5000|9000", Line(0))
+               Assert.Equal(2, CInt(g.Rows(0).Cells("zqty").Value))
+               Assert.Equal(9000D, lorbetra.POSGarvarex.var.subTotalTop)
+               ' Member repricing fails on the unreadable discount and keeps the row's total.
+               InputAnswer = "M001"
+               Pos.btnMember.PerformClick()
+               Assert.Contains("error", Messages)
+               Assert.Equal(9000D, lorbetra.POSGarvarex.var.subTotalTop)
            End Sub)
     End Sub
 
