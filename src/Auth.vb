@@ -8,7 +8,7 @@ Public Class Auth
         Public Shared is_useridNew As String
         Public Shared is_passwordNew As String
     End Class
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles btnBatal.Click
+    Private Sub btnBatal_Click(sender As Object, e As EventArgs) Handles btnBatal.Click
 
         'dont update
         POSGarvarex.DataGridView1.Columns.Item(2).ReadOnly = True

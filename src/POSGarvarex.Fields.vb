@@ -9,6 +9,7 @@ Partial Public Class POSGarvarex
 
     'Required by the Windows Form Designer
 
+#Region "Deklarasi Variable"
     Private WithEvents PD As New Printing.PrintDocument
     Dim PPD As New PrintPreviewDialog
     Dim con As New Odbc.OdbcConnection("Dsn=POS;uid=sa;pwd=<password>")
@@ -27,6 +28,7 @@ Partial Public Class POSGarvarex
     Dim kkredit As String = "0"
     Dim jnCard1 As String = "tes 1"
     Dim jnCard2 As String = "Tes 2"
+#End Region
 
     Public Sub New()
         InitializeComponent()

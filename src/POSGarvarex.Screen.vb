@@ -302,7 +302,7 @@ Partial Public Class POSGarvarex
         disableTxtAll()
     End Function
 
-    Private Sub Button18_Click(sender As Object, e As EventArgs) Handles btnKasAwal.Click
+    Private Sub btnKasAwal_Click(sender As Object, e As EventArgs) Handles btnKasAwal.Click
         ' posisi 9 is refused here, while btnBaru accepts only posisi 9.
         If posisi = 9 Then
             MsgBox("Butuh Akses Lebih Tinggi")
@@ -312,11 +312,11 @@ Partial Public Class POSGarvarex
         End If
     End Sub
 
-    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles btnTarikTunai.Click
+    Private Sub btnTarikTunai_Click(sender As Object, e As EventArgs) Handles btnTarikTunai.Click
         TarikTunai.ShowDialog()
     End Sub
 
-    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles btnMitra.Click
+    Private Sub btnMitra_Click(sender As Object, e As EventArgs) Handles btnMitra.Click
         Try
             'deleting rows with all columns Empty
             For i As Integer = DataGridView1.Rows.Count - 1 To 0 Step -1
@@ -358,7 +358,7 @@ Partial Public Class POSGarvarex
     ''' The bare file name is resolved against the working directory. A missing file is logged and
     ''' shown.
     ''' </summary>
-    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles btnCekHarga.Click
+    Private Sub btnCekHarga_Click(sender As Object, e As EventArgs) Handles btnCekHarga.Click
         Try
             Dim startInfo As ProcessStartInfo
             startInfo = New ProcessStartInfo
