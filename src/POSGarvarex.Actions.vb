@@ -295,7 +295,7 @@ Partial Public Class POSGarvarex
     ''' Reprices every row from V_SKSR and keeps var.subTotalTop in step by taking out each row's
     ''' old TOTAL and adding the new one.
     ''' </summary>
-    Function hitungUlang()
+    Sub hitungUlang()
         Try
             For Each row As DataGridViewRow In DataGridView1.Rows
                 Dim hargaTetap As String
@@ -408,7 +408,7 @@ Partial Public Class POSGarvarex
             Init.sendError(Reflection.MethodBase.GetCurrentMethod().Name & " | " & ex.Message)
             MsgBox(ex.Message)
         End Try
-    End Function
+    End Sub
 
     Private Sub btnNotaTunai_Click(sender As Object, e As EventArgs) Handles btnNotaTunai.Click
         NotaTunai.ShowDialog()

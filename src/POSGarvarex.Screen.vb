@@ -20,7 +20,7 @@ Partial Public Class POSGarvarex
     ''' Post-cancel layout: new sale, reprint and logoff are enabled, while payment, opening cash,
     ''' closing and login are disabled.
     ''' </summary>
-    Function batal()
+    Sub batal()
         Me.btnBaru.Enabled = True
         Me.btnPNKaryawan.Enabled = True
         Me.btnRePrint.Enabled = True
@@ -33,13 +33,13 @@ Partial Public Class POSGarvarex
         Me.btnKasAwal.Enabled = False
         Me.btnTutupKasir.Enabled = False
         Me.btnLogIn.Enabled = False
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Resets all per-sale state before a new receipt. AllowUserToAddRows is turned on, which
     ''' creates the placeholder row that the cancel count later skips.
     ''' </summary>
-    Function baru()
+    Sub baru()
         Try
             disableTxtAll()
             Me.btnBaru.Enabled = False
@@ -106,7 +106,7 @@ Partial Public Class POSGarvarex
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Next receipt number for this store and day: LOK, yyMMdd and a four-digit sequence one past
@@ -130,7 +130,7 @@ Partial Public Class POSGarvarex
     ''' Same buttons as baru, but the grid rows are kept. Only the voucher and payment totals are
     ''' reset, so the cashier returns to the item list.
     ''' </summary>
-    Function btlBayar()
+    Sub btlBayar()
         Me.btnBaru.Enabled = False
         Me.btnBayar.Enabled = True
         Me.btnNkaryawan.Enabled = True
@@ -159,13 +159,13 @@ Partial Public Class POSGarvarex
         var.subTotal = 0
         var.tunai = 0
         var.total = 0
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Logged-in idle state: sale buttons are off and the grid is emptied and disabled until a new
     ''' sale starts.
     ''' </summary>
-    Function standBy()
+    Sub standBy()
         Try
             var.nota = ""
             stripNota.Text = ""
@@ -209,12 +209,12 @@ Partial Public Class POSGarvarex
             MsgBox(ex.Message)
         End Try
 
-    End Function
+    End Sub
 
     ''' <summary>
     ''' btnLogIn is left unchanged here.
     ''' </summary>
-    Function disableBtnAll()
+    Sub disableBtnAll()
         Me.btnBaru.Enabled = False
         Me.btnBayar.Enabled = False
         Me.btnNkaryawan.Enabled = False
@@ -237,12 +237,12 @@ Partial Public Class POSGarvarex
 
         Me.btnLogOff.Enabled = False
         Me.btnKeluar.Enabled = False
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Clears and locks every payment field, including the card and approval details.
     ''' </summary>
-    Function disableTxtAll()
+    Sub disableTxtAll()
         txtSubTotal.Text = ""
         txtSubTotal.Enabled = False
         txtDiscount.Text = ""
@@ -267,12 +267,12 @@ Partial Public Class POSGarvarex
         txtNamaPemilik.Enabled = False
         txtApproval.Text = ""
         txtApproval.Enabled = False
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Only login and exit remain usable. The receipt number is cleared so no sale carries over.
     ''' </summary>
-    Function notLogin()
+    Sub notLogin()
         var.nota = ""
         stripNota.Text = ""
 
@@ -300,7 +300,7 @@ Partial Public Class POSGarvarex
         Me.btnLogIn.Enabled = True
         Me.btnKeluar.Enabled = True
         disableTxtAll()
-    End Function
+    End Sub
 
     Private Sub btnKasAwal_Click(sender As Object, e As EventArgs) Handles btnKasAwal.Click
         ' posisi 9 is refused here, while btnBaru accepts only posisi 9.
