@@ -8,107 +8,82 @@ Partial Public Class POSGarvarex
 
     Private Sub mainKartuBW_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles mainKartuBW.DoWork
         Try
-            Dim total1 As Integer = CType(e.Argument, Integer)
             con.Open()
-            Dim OdbTransaction As OdbcTransaction
-            OdbTransaction = con.BeginTransaction()
+            Dim TransKartu As OdbcTransaction
+            TransKartu = con.BeginTransaction()
             Dim cmdDetail As OdbcCommand
             Dim cmdPenj As OdbcCommand
             Dim cmdMcash As OdbcCommand
             cmdDetail = con.CreateCommand
-            cmdDetail.Transaction = OdbTransaction
+            cmdDetail.Transaction = TransKartu
             cmdDetail.CommandType = CommandType.StoredProcedure
             cmdPenj = con.CreateCommand
-            cmdPenj.Transaction = OdbTransaction
+            cmdPenj.Transaction = TransKartu
             cmdMcash = con.CreateCommand
-            cmdMcash.Transaction = OdbTransaction
+            cmdMcash.Transaction = TransKartu
             cmdMcash.CommandType = CommandType.StoredProcedure
-            Dim jam1 As Date = Date.Now.ToString("yyyy-MM-dd") & " 00:00:00"
-            Dim tgl1 As Date = Date.Now.ToString("yyyy/MM/dd")
 
 
-            Dim a1 As Integer = 0
+            Dim row As Integer = 0
 
             Dim insertPenj As String = "{call itera_psSANG(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"
             Dim insertDetail As String = "{call itera_psTBILL(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"
 
             'CEK MCASH
             'IF MCASH = 1 THEN CONFIRM RESPONSE
-            If [var].isMcash = "1" Then
-                Dim webAddr1 As String = [var].commElbUrl
-                Dim httpWebRequest4 As System.Net.WebRequest = System.Net.WebRequest.Create(webAddr1)
-                httpWebRequest4.Method = "POST"
-                Dim dataStart1 As String = "<Data>"
-                Dim dataEnd1 As String = "</Data>"
-                Dim BILL_COUNT1 As Integer
-                BILL_COUNT1 = ([var].nVoucher).Count
-
-                Dim postData4 As String = vbCr & vbLf & " <billerpayreq>" & vbCr & vbLf & " <trxid>" & [var].trxidMcash & "</trxid>" & vbCr & vbLf & " <date>" & [var].timestampMcash & "</date>" & vbCr & vbLf & " <data>" & vbCr & vbLf & " <ordercode>" & [var].ordercodeMcash & "</ordercode>" & vbCr & vbLf & " <barcode>" & [var].barcodeMcash & "</barcode>" & vbCr & vbLf & " <price>" & [var].priceMcash & "</price>" & vbCr & vbLf & " <noreff>" & [var].noreffMcash & "</noreff>" & vbCr & vbLf & " </data>" & vbCr & vbLf & " <trxtype>1</trxtype>" & vbCr & vbLf & "</billerpayreq>" & vbCr & vbLf & ""
+            If var.isMcash = "1" Then
+                Dim webAddr As String = var.commElbUrl
+                Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(webAddr)
+                request.Method = "POST"
+                Dim postData As String = vbCrLf & " <billerpayreq>" & vbCrLf & " <trxid>" & var.trxidMcash & "</trxid>" & vbCrLf & " <date>" & var.timestampMcash & "</date>" & vbCrLf & " <data>" & vbCrLf & " <ordercode>" & var.ordercodeMcash & "</ordercode>" & vbCrLf & " <barcode>" & var.barcodeMcash & "</barcode>" & vbCrLf & " <price>" & var.priceMcash & "</price>" & vbCrLf & " <noreff>" & var.noreffMcash & "</noreff>" & vbCrLf & " </data>" & vbCrLf & " <trxtype>1</trxtype>" & vbCrLf & "</billerpayreq>" & vbCrLf
                 Try
-                    Dim byteArray3 As Byte() = Encoding.UTF8.GetBytes(postData4)
-                    httpWebRequest4.ContentType = "application/xml"
-                    httpWebRequest4.ContentLength = byteArray3.Length
-                    Dim reqStream As Stream = httpWebRequest4.GetRequestStream()
-                    reqStream.Write(byteArray3, 0, byteArray3.Length)
+                    Dim byteArray As Byte() = Encoding.UTF8.GetBytes(postData)
+                    request.ContentType = "application/xml"
+                    request.ContentLength = byteArray.Length
+                    Dim reqStream As Stream = request.GetRequestStream()
+                    reqStream.Write(byteArray, 0, byteArray.Length)
                     reqStream.Close()
-                    Dim respon1 As System.Net.WebResponse = httpWebRequest4.GetResponse()
-                    reqStream = respon1.GetResponseStream()
-                    Dim reader2 As New StreamReader(reqStream)
-                    Dim trxid As String = ""
-                    Dim trxdate As String = ""
-                    Dim ordercode As String = ""
-                    Dim barcode As String = ""
-                    Dim price As String = ""
-                    Dim noreff As String = ""
-                    Dim status As String = ""
-                    Dim timest As String = ""
-                    Dim msg As String = ""
+                    Dim response As System.Net.WebResponse = request.GetResponse()
+                    reqStream = response.GetResponseStream()
+                    Dim reader As New StreamReader(reqStream)
 
-                    Dim object2 As String = reader2.ReadToEnd()
-                    Dim doc2 As New XmlDocument()
-                    doc2.XmlResolver = Nothing
-                    doc2.LoadXml(object2)
+                    Dim responseString As String = reader.ReadToEnd()
+                    Dim xmldoc As New XmlDocument()
+                    xmldoc.XmlResolver = Nothing
+                    xmldoc.LoadXml(responseString)
 
-                    Dim data As XmlNodeList = doc2.DocumentElement.SelectNodes("/billerpayres")
-                    Dim data2 As XmlNodeList = doc2.DocumentElement.SelectNodes("/billerpayres/data")
+                    Dim data As XmlNodeList = xmldoc.DocumentElement.SelectNodes("/billerpayres")
+                    Dim data2 As XmlNodeList = xmldoc.DocumentElement.SelectNodes("/billerpayres/data")
 
-                    trxid = data(0).SelectSingleNode("trxid").InnerText
-                    ordercode = data(0).SelectSingleNode("ordercode").InnerText
-                    barcode = data(0).SelectSingleNode("barcode").InnerText
-                    price = data(0).SelectSingleNode("price").InnerText
-                    noreff = data(0).SelectSingleNode("noreff").InnerText
-                    status = data(0).SelectSingleNode("status").InnerText
-                    timest = data(0).SelectSingleNode("timestamp").InnerText
+                    var.trxidMcash = data(0).SelectSingleNode("trxid").InnerText
+                    var.ordercodeMcash = data(0).SelectSingleNode("ordercode").InnerText
+                    var.barcodeMcash = data(0).SelectSingleNode("barcode").InnerText
+                    var.priceMcash = data(0).SelectSingleNode("price").InnerText
+                    var.noreffMcash = data(0).SelectSingleNode("noreff").InnerText
+                    var.statusMcash = data(0).SelectSingleNode("status").InnerText
+                    var.timestampMcash = data(0).SelectSingleNode("timestamp").InnerText
+                    var.msgMcash = data2(0).SelectSingleNode("msg").InnerText
 
-                    [var].trxidMcash = data(0).SelectSingleNode("trxid").InnerText
-                    [var].ordercodeMcash = data(0).SelectSingleNode("ordercode").InnerText
-                    [var].barcodeMcash = data(0).SelectSingleNode("barcode").InnerText
-                    [var].priceMcash = data(0).SelectSingleNode("price").InnerText
-                    [var].noreffMcash = data(0).SelectSingleNode("noreff").InnerText
-                    [var].statusMcash = data(0).SelectSingleNode("status").InnerText
-                    [var].timestampMcash = data(0).SelectSingleNode("timestamp").InnerText
-                    [var].msgMcash = data2(0).SelectSingleNode("msg").InnerText
-
-                    Console.WriteLine(object2)
-                    reader2.Close()
+                    Console.WriteLine(responseString)
+                    reader.Close()
                     reqStream.Close()
-                    respon1.Close()
+                    response.Close()
                 Catch ex As Exception
-                    sendError("" & System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
+                    sendError(System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
                     MsgBox("Gagal mendapatkan return pembayaran dari server, Tidak dapat tersambung ke server. Cek Koneksi Interet", MsgBoxStyle.Critical, "ERROR")
                     Exit Sub
                 End Try
             End If
 
-            If [var].isMcash = "1" Then
+            If var.isMcash = "1" Then
                 Dim insertMcash = "{call psELB(?,?,?,?,?,?,?,?)}"
-                cmdMcash.Parameters.AddWithValue("@TRXID", [var].trxidMcash)
-                cmdMcash.Parameters.AddWithValue("@TRXHRG", [var].priceMcash)
-                cmdMcash.Parameters.AddWithValue("@TRXREFF", [var].noreffMcash)
-                cmdMcash.Parameters.AddWithValue("@TRXMSG", [var].msgMcash)
-                cmdMcash.Parameters.AddWithValue("@TRXOC", [var].ordercodeMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXID", var.trxidMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXHRG", var.priceMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXREFF", var.noreffMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXMSG", var.msgMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXOC", var.ordercodeMcash)
                 cmdMcash.Parameters.AddWithValue("@TRXDATE", Date.Now.ToString("yyyyMMdd"))
-                cmdMcash.Parameters.AddWithValue("@TRXLOK", [var].lok)
+                cmdMcash.Parameters.AddWithValue("@TRXLOK", var.lok)
                 cmdMcash.Parameters.AddWithValue("@TRXKASIR", userid)
 
                 cmdMcash.CommandText = cmdMcash.CommandText & insertMcash
@@ -116,101 +91,100 @@ Partial Public Class POSGarvarex
             End If
 
             Dim totalSales As Integer = 0
-            While (a1 < Me.DataGridView1.Rows.Count - 1)
+            While (row < Me.DataGridView1.Rows.Count - 1)
 
-                Dim qtyPromo As Decimal = CDec(DataGridView1.Item(5, a1).Value)
-                Dim hargaDisc As Decimal = CDec(DataGridView1.Item(2, a1).Value)
-                Dim totaldsc As Decimal = CDec(DataGridView1.Item(6, a1).Value)
-                Dim hargaE As Decimal = CDec(DataGridView1.Item(12, a1).Value)
-                Dim hAver As Decimal = If([var].isMcash = 1, 0, CDec(DataGridView1.Item(7, a1).Value))
-                cmdDetail.Parameters.AddWithValue("@NOTA", [var].nota)
+                Dim disc As Decimal = CDec(DataGridView1.Item(5, row).Value)
+                Dim qty As Decimal = CDec(DataGridView1.Item(2, row).Value)
+                Dim totaldsc As Decimal = CDec(DataGridView1.Item(6, row).Value)
+                Dim hargaE As Decimal = CDec(DataGridView1.Item(12, row).Value)
+                Dim hAver As Decimal = If(var.isMcash = 1, 0, CDec(DataGridView1.Item(7, row).Value))
+                cmdDetail.Parameters.AddWithValue("@NOTA", var.nota)
                 cmdDetail.Parameters.AddWithValue("@TGL", Date.Now.ToString("yyyyMMdd"))
-                cmdDetail.Parameters.AddWithValue("@BARA", DataGridView1.Item(0, a1).Value)
-                cmdDetail.Parameters.AddWithValue("@NAMA", DataGridView1.Item(1, a1).Value)
-                cmdDetail.Parameters.AddWithValue("@QTY", hargaDisc)
-                cmdDetail.Parameters.AddWithValue("@SATUAN", DataGridView1.Item(3, a1).Value)
-                cmdDetail.Parameters.AddWithValue("@HARGA", DataGridView1.Item(11, a1).Value)
-                cmdDetail.Parameters.AddWithValue("@DISC", qtyPromo)
+                cmdDetail.Parameters.AddWithValue("@BARA", DataGridView1.Item(0, row).Value)
+                cmdDetail.Parameters.AddWithValue("@NAMA", DataGridView1.Item(1, row).Value)
+                cmdDetail.Parameters.AddWithValue("@QTY", qty)
+                cmdDetail.Parameters.AddWithValue("@SATUAN", DataGridView1.Item(3, row).Value)
+                cmdDetail.Parameters.AddWithValue("@HARGA", DataGridView1.Item(11, row).Value)
+                cmdDetail.Parameters.AddWithValue("@DISC", disc)
                 cmdDetail.Parameters.AddWithValue("@TOTAL", totaldsc)
                 cmdDetail.Parameters.AddWithValue("@HARGAE", hargaE)
 
-                If [var].isMcash = 1 Then
-                    cmdDetail.Parameters.AddWithValue("@HAVER", Trim(DataGridView1.Item(7, a1).Value))
+                If var.isMcash = 1 Then
+                    cmdDetail.Parameters.AddWithValue("@HAVER", Trim(DataGridView1.Item(7, row).Value))
                 Else
                     cmdDetail.Parameters.AddWithValue("@HAVER", hAver)
                 End If
 
-                cmdDetail.Parameters.AddWithValue("@TOTALE", DataGridView1.Item(12, a1).Value * DataGridView1.Item(2, a1).Value)
+                cmdDetail.Parameters.AddWithValue("@TOTALE", DataGridView1.Item(12, row).Value * DataGridView1.Item(2, row).Value)
                 cmdDetail.Parameters.AddWithValue("@LKBP", "T")
                 cmdDetail.Parameters.AddWithValue("@BARA1", "-")
                 cmdDetail.Parameters.AddWithValue("@SNV", "-")
                 cmdDetail.Parameters.AddWithValue("@TIMBANG", "F")
-                cmdDetail.Parameters.AddWithValue("@URUT", a1 + 1)
+                cmdDetail.Parameters.AddWithValue("@URUT", row + 1)
                 cmdDetail.CommandText = cmdDetail.CommandText & insertDetail
 
-                totalSales = totalSales + DataGridView1.Item(6, a1).Value
-                a1 = a1 + 1
+                totalSales = totalSales + DataGridView1.Item(6, row).Value
+                row = row + 1
             End While
 
             'UPDATE TERPAKAI DI TB GEN VOUCHER
-            If [var].voucher > 0 Then
-                Dim httpWebRequest4 As System.Net.WebRequest = System.Net.WebRequest.Create([var].uVoucherUrl)
-                httpWebRequest4.Method = "POST"
-                Dim dataStart1 As String = "<Data>"
-                Dim dataEnd1 As String = "</Data>"
-                Dim BILL_COUNT1 As Integer
-                BILL_COUNT1 = ([var].nVoucher).Count
-                Dim postData2 As String
-                For i As Integer = 1 To BILL_COUNT1
+            If var.voucher > 0 Then
+                Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(var.uVoucherUrl)
+                request.Method = "POST"
+                Dim dataStart As String = "<Data>"
+                Dim dataEnd As String = "</Data>"
+                Dim countVoucher As Integer
+                countVoucher = var.nVoucher.Count
+                Dim postData As String
+                For i As Integer = 1 To countVoucher
                     Dim voucherrawstring As String
-                    voucherrawstring = vbCr & vbLf & "<Voucher>" & vbCr & vbLf & vbTab & "<noseri>" & [var].nVoucher(i - 1) & "</noseri>" & vbCr & vbLf & vbTab & "<lok>" & Label1.Text & "</lok>" & vbCr & vbLf & vbTab & "<userid>" & [var].noMember & "</userid>" & vbCr & vbLf & "</Voucher>"
-                    postData2 = postData2 + voucherrawstring
+                    voucherrawstring = vbCrLf & "<Voucher>" & vbCrLf & vbTab & "<noseri>" & var.nVoucher(i - 1) & "</noseri>" & vbCrLf & vbTab & "<lok>" & Label1.Text & "</lok>" & vbCrLf & vbTab & "<userid>" & var.noMember & "</userid>" & vbCrLf & "</Voucher>"
+                    postData = postData + voucherrawstring
 
                 Next
-                Dim postDataSend1 As String = dataStart1 + postData2 + dataEnd1
+                Dim postDataSend As String = dataStart + postData + dataEnd
                 Try
-                    Dim byteArray2 As Byte() = Encoding.UTF8.GetBytes(postDataSend1)
-                    httpWebRequest4.ContentType = "application/xml"
-                    httpWebRequest4.ContentLength = byteArray2.Length
-                    Dim reqStream As Stream = httpWebRequest4.GetRequestStream()
-                    reqStream.Write(byteArray2, 0, byteArray2.Length)
+                    Dim byteArray As Byte() = Encoding.UTF8.GetBytes(postDataSend)
+                    request.ContentType = "application/xml"
+                    request.ContentLength = byteArray.Length
+                    Dim reqStream As Stream = request.GetRequestStream()
+                    reqStream.Write(byteArray, 0, byteArray.Length)
                     reqStream.Close()
-                    Dim respon1 As System.Net.WebResponse = httpWebRequest4.GetResponse()
-                    reqStream = respon1.GetResponseStream()
-                    Dim reader2 As New StreamReader(reqStream)
+                    Dim response As System.Net.WebResponse = request.GetResponse()
+                    reqStream = response.GetResponseStream()
+                    Dim reader As New StreamReader(reqStream)
 
-                    Dim object2 As String = reader2.ReadToEnd()
-                    Console.WriteLine(object2)
-                    reader2.Close()
+                    Dim responseString As String = reader.ReadToEnd()
+                    Console.WriteLine(responseString)
+                    reader.Close()
                     reqStream.Close()
-                    respon1.Close()
+                    response.Close()
                 Catch ex As Exception
-                    sendError("" & System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
+                    sendError(System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
                     MsgBox("Gagal update voucher, Tidak dapat tersambung ke server. Cek Koneksi Interet", MsgBoxStyle.Critical, "ERROR")
                     Exit Sub
                 End Try
             End If
 
 
-            Dim kembali1 As Integer
-            kembali1 = [var].kembali
+            Dim kembali As Integer
+            kembali = var.kembali
 
-            Dim userid1 = userid.Replace(" ", "")
-            Dim tunai1 = txtTunai.Text.Replace(".", "")
+            Dim tunai = txtTunai.Text.Replace(".", "")
 
-            cmdPenj.Parameters.AddWithValue("@NOTA", [var].nota)
+            cmdPenj.Parameters.AddWithValue("@NOTA", var.nota)
             cmdPenj.Parameters.AddWithValue("@TGL", Date.Now.ToString("yyyyMMdd"))
             cmdPenj.Parameters.AddWithValue("@JAMD", CStr(TimeOfDay))
             cmdPenj.Parameters.AddWithValue("@USERID", userid)
             cmdPenj.Parameters.AddWithValue("@STOTAL", totalSales)
             cmdPenj.Parameters.AddWithValue("@DCARD", 0)
             cmdPenj.Parameters.AddWithValue("@NDCARD", 0)
-            cmdPenj.Parameters.AddWithValue("@NVOC", [var].voucher)
-            cmdPenj.Parameters.AddWithValue("@GTOTAL", (totalSales + [var].donasi))
-            cmdPenj.Parameters.AddWithValue("@NTUNAI", tunai1)
+            cmdPenj.Parameters.AddWithValue("@NVOC", var.voucher)
+            cmdPenj.Parameters.AddWithValue("@GTOTAL", (totalSales + var.donasi))
+            cmdPenj.Parameters.AddWithValue("@NTUNAI", tunai)
             cmdPenj.Parameters.AddWithValue("@NDEBET", kdebet)
             cmdPenj.Parameters.AddWithValue("@NKREDIT", kkredit)
-            cmdPenj.Parameters.AddWithValue("@NKEMBALI", kembali1)
+            cmdPenj.Parameters.AddWithValue("@NKEMBALI", kembali)
 
             cmdPenj.Parameters.AddWithValue("@NOCARD1", noCard1)
             cmdPenj.Parameters.AddWithValue("@NMCARD1", nmCard1)
@@ -221,34 +195,34 @@ Partial Public Class POSGarvarex
             cmdPenj.Parameters.AddWithValue("@JNCARD2", jnCard2)
             cmdPenj.Parameters.AddWithValue("@APPR2", appr2)
             cmdPenj.Parameters.AddWithValue("@NPIUTANG", 0)
-            cmdPenj.Parameters.AddWithValue("@KODE", [var].noMember & "")
+            cmdPenj.Parameters.AddWithValue("@KODE", var.noMember & "")
             cmdPenj.Parameters.AddWithValue("@LVOID", "F")
-            cmdPenj.Parameters.AddWithValue("@NPB", [var].donasi)
-            cmdPenj.Parameters.AddWithValue("@LOK", [var].lok)
+            cmdPenj.Parameters.AddWithValue("@NPB", var.donasi)
+            cmdPenj.Parameters.AddWithValue("@LOK", var.lok)
             cmdPenj.Parameters.AddWithValue("@STOTALP", 0)
-            If [var].isAltera = 1 Then
-                cmdPenj.Parameters.AddWithValue("@TRXMSG", [var].resultAltera)
+            If var.isAltera = 1 Then
+                cmdPenj.Parameters.AddWithValue("@TRXMSG", var.resultAltera)
             Else
-                cmdPenj.Parameters.AddWithValue("@TRXMSG", [var].msgMcash)
+                cmdPenj.Parameters.AddWithValue("@TRXMSG", var.msgMcash)
             End If
 
             cmdPenj.Parameters.AddWithValue("@PROMOTM", "F")
-            cmdPenj.Parameters.AddWithValue("@NOHP", [var].nohp)
-            cmdPenj.Parameters.AddWithValue("@EMAIL", [var].email)
+            cmdPenj.Parameters.AddWithValue("@NOHP", var.nohp)
+            cmdPenj.Parameters.AddWithValue("@EMAIL", var.email)
 
             cmdPenj.CommandText = cmdPenj.CommandText & insertPenj
 
             Try
                 cmdDetail.ExecuteNonQuery()
                 cmdPenj.ExecuteNonQuery()
-                OdbTransaction.Commit()
+                TransKartu.Commit()
                 e.Result = True
                 con.Close()
             Catch ex As Exception
-                sendError("" & System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
+                sendError(System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
                 MsgBox("error: " & ex.Message)
                 Try
-                    OdbTransaction.Rollback()
+                    TransKartu.Rollback()
                     MsgBox("Error Transaksi Tidak Masuk di Penjualan, Silahkan Coba Lagi", MsgBoxStyle.Critical, "ERROR")
                     Exit Sub
                 Catch ex1 As Exception
@@ -258,7 +232,7 @@ Partial Public Class POSGarvarex
 
 
         Catch ex As Exception
-            sendError("" & System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
+            sendError(System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
             MsgBox(ex.Message)
         Finally
             con.Close()
@@ -278,42 +252,40 @@ Partial Public Class POSGarvarex
                 btnBatalBayar.Enabled = True
                 Exit Sub
             End If
-            ' Create new paper size.
-            Dim paperSize As New System.Drawing.Printing.PaperSize("My Envelope", 250, 3000)
-            printTunai(Trim([var].nota))
-            postingNotaBW.RunWorkerAsync([var].nota)
-            Result.lblTotal.Text = Format(Val([var].total), "Rp, ###,###")
+            printTunai(Trim(var.nota))
+            postingNotaBW.RunWorkerAsync(var.nota)
+            Result.lblTotal.Text = Format(Val(var.total), "Rp, ###,###")
             If txtKdebet.Text = "" And txtTunai.Text = 0 Then
-                Result.lblBayar.Text = Format(Val([var].nKredit), "Rp, ###,###")
+                Result.lblBayar.Text = Format(Val(var.nKredit), "Rp, ###,###")
             End If
             If txtKkredit.Text = "" And txtTunai.Text = 0 Then
-                Result.lblBayar.Text = Format(Val([var].nDebet), "Rp, ###,###")
+                Result.lblBayar.Text = Format(Val(var.nDebet), "Rp, ###,###")
             End If
 
-            If Val([var].voucher) = 0 Then
-                Result.lblVoucher.Text = Format(Val([var].voucher), "Rp, 0")
+            If Val(var.voucher) = 0 Then
+                Result.lblVoucher.Text = Format(Val(var.voucher), "Rp, 0")
             Else
-                Result.lblVoucher.Text = Format(Val([var].voucher), "Rp, ###,###")
+                Result.lblVoucher.Text = Format(Val(var.voucher), "Rp, ###,###")
             End If
 
-            If Val([var].kembali) = 0 Then
-                Result.lblKembali.Text = Format(Val([var].kembali), "Rp, 0")
+            If Val(var.kembali) = 0 Then
+                Result.lblKembali.Text = Format(Val(var.kembali), "Rp, 0")
             Else
-                Result.lblKembali.Text = Format(Val([var].kembali), "Rp, ###,###")
+                Result.lblKembali.Text = Format(Val(var.kembali), "Rp, ###,###")
             End If
 
 
             Result.MdiParent = Me.MdiParent
             Result.ShowDialog()
 
-            [var].nota = ""
+            var.nota = ""
             stripNota.Text = ""
             System.Threading.Thread.Sleep(800)
             disableTxtAll()
             standBy()
             ToolStripProgressBar1.Value = 0
         Catch ex As Exception
-            sendError("" & System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
+            sendError(System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
             MsgBox(ex.Message)
         End Try
 
@@ -341,7 +313,7 @@ Partial Public Class POSGarvarex
 
 
         Catch ex As Exception
-            sendError("" & System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
+            sendError(System.Reflection.MethodBase.GetCurrentMethod.Name & " | " & ex.Message)
             MsgBox(ex.Message)
 
         End Try
