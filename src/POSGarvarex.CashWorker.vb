@@ -25,15 +25,12 @@ Partial Public Class POSGarvarex
     Private Sub mainTunaiBW_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles mainTunaiBW.DoWork
         Try
 
-            Dim flagCharge As Integer = e.Argument
-            Dim nilai, popupD, popupV As String
-
             Dim TransTunai As OdbcTransaction
             con.Open()
 
             Dim command As OdbcCommand
-            Dim cini As OdbcCommand
-            Dim cini2 As OdbcCommand
+            Dim cmdPenj As OdbcCommand
+            Dim cmdMcash As OdbcCommand
             ' OdbcCommand requires its Transaction property to be set while the connection has an
             ' open local transaction, so each command created below is enlisted before it is
             ' executed.
@@ -42,30 +39,30 @@ Partial Public Class POSGarvarex
             command.Transaction = TransTunai
             command.CommandType = CommandType.StoredProcedure
 
-            cini = con.CreateCommand
-            cini.Transaction = TransTunai
+            cmdPenj = con.CreateCommand
+            cmdPenj.Transaction = TransTunai
 
-            cini2 = con.CreateCommand
-            cini2.Transaction = TransTunai
-            cini2.CommandType = CommandType.StoredProcedure
+            cmdMcash = con.CreateCommand
+            cmdMcash.Transaction = TransTunai
+            cmdMcash.CommandType = CommandType.StoredProcedure
 
-            Dim Tglku As Date
-            Dim coba As Date
-            ' Assigning this text to a Date gives today at midnight; coba below holds the same
+            Dim tglJam As Date
+            Dim tgl As Date
+            ' Assigning this text to a Date gives today at midnight; tgl below holds the same
             ' day. The time of sale is sent separately as @JAMD.
-            Tglku = System.DateTime.Now.ToString("yyyy-MM-dd") & " 00:00:00"
+            tglJam = System.DateTime.Now.ToString("yyyy-MM-dd") & " 00:00:00"
 
 
-            coba = DateTime.Now.ToString("yyyy/MM/dd")
+            tgl = DateTime.Now.ToString("yyyy/MM/dd")
 
 
             Dim row As Integer
 
             row = 0
-            Dim query, cetak1, cetak2 As String
+            Dim insertPenj, insertDetail As String
 
-            query = "{call itera_psSANG(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"
-            cetak1 = "{call itera_psTBILL(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"
+            insertPenj = "{call itera_psSANG(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"
+            insertDetail = "{call itera_psTBILL(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"
 
             ' The running sum is converted back to Integer on every assignment, so fractional row
             ' totals are rounded away.
@@ -79,7 +76,7 @@ Partial Public Class POSGarvarex
                 ' OdbcCommand binds parameters by position and ignores the names, so these 17
                 ' AddWithValue calls must stay in the order of the 17 markers in itera_psTBILL.
                 command.Parameters.AddWithValue("@NOTA", var.nota)
-                command.Parameters.AddWithValue("@TGL", Tglku)
+                command.Parameters.AddWithValue("@TGL", tglJam)
                 command.Parameters.AddWithValue("@BARA", DataGridView1.Item(0, row).Value)
                 command.Parameters.AddWithValue("@NAMA", DataGridView1.Item(1, row).Value)
                 command.Parameters.AddWithValue("@QTY", qty)
@@ -115,7 +112,7 @@ Partial Public Class POSGarvarex
                 ' Row position starting at 1, so the first grid row is 1.
                 command.Parameters.AddWithValue("@URUT", (row + 1))
 
-                command.CommandText = command.CommandText + cetak1
+                command.CommandText = command.CommandText + insertDetail
 
                 STOTAL = STOTAL + DataGridView1.Item(6, row).Value
 
@@ -131,10 +128,6 @@ Partial Public Class POSGarvarex
 
                 request.Method = "POST"
                 Dim stringxml As String
-                Dim datapos As String = "<Data>"
-                Dim datapos2 As String = "</Data>"
-                Dim countVoucher As Integer
-                countVoucher = var.nVoucher.Count
 
                 stringxml = "
  <billerpayreq>
@@ -167,46 +160,28 @@ Partial Public Class POSGarvarex
                     response = request.GetResponse()
                     requestStream = response.GetResponseStream()
                     Dim responseReader As StreamReader = New StreamReader(requestStream)
-                    Dim trxid, ordercode, barcode, price, noreff, status, timestamp, valress, jsonres As String
-                    trxid = ""
-                    ordercode = ""
-                    barcode = ""
-                    price = ""
-                    noreff = ""
-                    status = ""
-                    timestamp = ""
-                    valress = ""
-                    jsonres = ""
                     Dim responseString = responseReader.ReadToEnd()
                     Dim xmldoc As XmlDocument = New XmlDocument()
                     ' With no resolver, DTDs and external entities in the response are not
                     ' fetched.
                     xmldoc.XmlResolver = Nothing
-                    Dim XStr As XmlNodeList
-                    Dim Xdata As XmlNodeList
+                    Dim data As XmlNodeList
+                    Dim data2 As XmlNodeList
                     xmldoc.LoadXml(responseString)
-                    XStr = xmldoc.DocumentElement.SelectNodes("/billerpayres")
-                    Xdata = xmldoc.DocumentElement.SelectNodes("/billerpayres/data")
+                    data = xmldoc.DocumentElement.SelectNodes("/billerpayres")
+                    data2 = xmldoc.DocumentElement.SelectNodes("/billerpayres/data")
 
-                    trxid = (XStr(0).SelectSingleNode("trxid").InnerText)
-                    ordercode = (XStr(0).SelectSingleNode("ordercode").InnerText)
-                    barcode = (XStr(0).SelectSingleNode("barcode").InnerText)
-                    price = (XStr(0).SelectSingleNode("price").InnerText)
-                    noreff = (XStr(0).SelectSingleNode("noreff").InnerText)
-                    status = (XStr(0).SelectSingleNode("status").InnerText)
-                    timestamp = (XStr(0).SelectSingleNode("timestamp").InnerText)
-
-                    var.trxidMcash = (XStr(0).SelectSingleNode("trxid").InnerText)
-                    var.ordercodeMcash = (XStr(0).SelectSingleNode("ordercode").InnerText)
-                    var.barcodeMcash = (XStr(0).SelectSingleNode("barcode").InnerText)
-                    var.priceMcash = (XStr(0).SelectSingleNode("price").InnerText)
-                    var.noreffMcash = (XStr(0).SelectSingleNode("noreff").InnerText)
-                    var.statusMcash = (XStr(0).SelectSingleNode("status").InnerText)
-                    var.timestampMcash = (XStr(0).SelectSingleNode("timestamp").InnerText)
+                    var.trxidMcash = (data(0).SelectSingleNode("trxid").InnerText)
+                    var.ordercodeMcash = (data(0).SelectSingleNode("ordercode").InnerText)
+                    var.barcodeMcash = (data(0).SelectSingleNode("barcode").InnerText)
+                    var.priceMcash = (data(0).SelectSingleNode("price").InnerText)
+                    var.noreffMcash = (data(0).SelectSingleNode("noreff").InnerText)
+                    var.statusMcash = (data(0).SelectSingleNode("status").InnerText)
+                    var.timestampMcash = (data(0).SelectSingleNode("timestamp").InnerText)
 
                     ' This message is saved as @TRXMSG of the receipt when the sale is not a bill
                     ' payment.
-                    var.msgMcash = (Xdata(0).SelectSingleNode("msg").InnerText)
+                    var.msgMcash = (data2(0).SelectSingleNode("msg").InnerText)
 
                     Console.WriteLine(responseString)
                     responseReader.Close()
@@ -226,8 +201,7 @@ Partial Public Class POSGarvarex
             If var.isAltera = 1 Then
                 Dim datein As String = DateTime.Now.ToString("yyyy/MM/dd")
                 Dim lokasi As String = var.lok
-                Dim macAddress As String = (userid)
-                Dim id_trx, nominal, referensi, msg, oc As String
+                Dim id_trx, nominal, msg, oc As String
 
                 If var.alteraJns = 1 Then
                     Dim json As String
@@ -428,8 +402,8 @@ gagal:
                 command2.Transaction = TransTunai
                 command2.CommandType = CommandType.StoredProcedure
 
-                Dim cobaquery As String
-                cobaquery = "{call psALTERRA(?,?,?,?,?,?,?,?)}"
+                Dim insertAlterra As String
+                insertAlterra = "{call psALTERRA(?,?,?,?,?,?,?,?)}"
                 command2.Parameters.AddWithValue("@TRXID", id_trx)
                 command2.Parameters.AddWithValue("@TRXHRG", nominal)
                 command2.Parameters.AddWithValue("@TRXREFF", oc)
@@ -439,7 +413,7 @@ gagal:
                 command2.Parameters.AddWithValue("@TRXLOK", lokasi)
                 command2.Parameters.AddWithValue("@TRXKASIR", userid)
 
-                command2.CommandText = command2.CommandText + cobaquery
+                command2.CommandText = command2.CommandText + insertAlterra
 
                 command2.ExecuteNonQuery()
 
@@ -511,20 +485,20 @@ gagal:
             If var.isMcash = "1" Then
 
 
-                Dim cetak4 As String
+                Dim insertMcash As String
 
-                cetak4 = "{call psELB(?,?,?,?,?,?,?,?)}"
-                cini2.Parameters.AddWithValue("@TRXID", var.trxidMcash)
-                cini2.Parameters.AddWithValue("@TRXHRG", var.priceMcash)
-                cini2.Parameters.AddWithValue("@TRXREFF", var.noreffMcash)
-                cini2.Parameters.AddWithValue("@TRXMSG", var.msgMcash)
-                cini2.Parameters.AddWithValue("@TRXOC", var.ordercodeMcash)
-                cini2.Parameters.AddWithValue("@TRXDATE", Tglku)
-                cini2.Parameters.AddWithValue("@TRXLOK", var.lok)
-                cini2.Parameters.AddWithValue("@TRXKASIR", userid)
+                insertMcash = "{call psELB(?,?,?,?,?,?,?,?)}"
+                cmdMcash.Parameters.AddWithValue("@TRXID", var.trxidMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXHRG", var.priceMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXREFF", var.noreffMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXMSG", var.msgMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXOC", var.ordercodeMcash)
+                cmdMcash.Parameters.AddWithValue("@TRXDATE", tglJam)
+                cmdMcash.Parameters.AddWithValue("@TRXLOK", var.lok)
+                cmdMcash.Parameters.AddWithValue("@TRXKASIR", userid)
 
-                cini2.CommandText = cini2.CommandText + cetak4
-                cini2.ExecuteNonQuery()
+                cmdMcash.CommandText = cmdMcash.CommandText + insertMcash
+                cmdMcash.ExecuteNonQuery()
 
             End If
 
@@ -532,56 +506,55 @@ gagal:
 
             ' Change is stored as a whole number and rounded by the conversion.
             kembali = CType(var.kembali, Integer)
-            Dim idUser As String = userid.Replace(" ", "")
             ' Dots are removed from the cash text, so "50.000" is sent as "50000".
             Dim valTun As String = txtTunai.Text.Replace(".", "")
-            cini.Parameters.AddWithValue("@NOTA", var.nota)
-            cini.Parameters.AddWithValue("@TGL", coba)
+            cmdPenj.Parameters.AddWithValue("@NOTA", var.nota)
+            cmdPenj.Parameters.AddWithValue("@TGL", tgl)
 
             ' The time is sent as text in the format of the current culture.
-            cini.Parameters.AddWithValue("@JAMD", TimeOfDay & "")
-            cini.Parameters.AddWithValue("@USERID", userid)
-            cini.Parameters.AddWithValue("@STOTAL", STOTAL)
-            cini.Parameters.AddWithValue("@DCARD", 0)
-            cini.Parameters.AddWithValue("@NDCARD", 0)
-            cini.Parameters.AddWithValue("@NVOC", var.voucher)
+            cmdPenj.Parameters.AddWithValue("@JAMD", TimeOfDay & "")
+            cmdPenj.Parameters.AddWithValue("@USERID", userid)
+            cmdPenj.Parameters.AddWithValue("@STOTAL", STOTAL)
+            cmdPenj.Parameters.AddWithValue("@DCARD", 0)
+            cmdPenj.Parameters.AddWithValue("@NDCARD", 0)
+            cmdPenj.Parameters.AddWithValue("@NVOC", var.voucher)
             ' The grand total adds the donation to the item sum, for example 48,500 + 500 =
             ' 49,000. The donation alone is also sent as @NPB.
-            cini.Parameters.AddWithValue("@GTOTAL", STOTAL + var.donasi)
-            cini.Parameters.AddWithValue("@NTUNAI", valTun)
-            cini.Parameters.AddWithValue("@NDEBET", 0)
-            cini.Parameters.AddWithValue("@NKREDIT", 0)
-            cini.Parameters.AddWithValue("@NKEMBALI", kembali)
-            cini.Parameters.AddWithValue("@NOCARD1", "-")
-            cini.Parameters.AddWithValue("@NMCARD1", "-")
-            cini.Parameters.AddWithValue("@JNCARD1", "-")
-            cini.Parameters.AddWithValue("@APPR1", "-")
-            cini.Parameters.AddWithValue("@NOCARD2", "-")
-            cini.Parameters.AddWithValue("@NMCARD2", "-")
-            cini.Parameters.AddWithValue("@JNCARD2", "-")
-            cini.Parameters.AddWithValue("@APPR2", "-")
-            cini.Parameters.AddWithValue("@NPIUTANG", 0)
+            cmdPenj.Parameters.AddWithValue("@GTOTAL", STOTAL + var.donasi)
+            cmdPenj.Parameters.AddWithValue("@NTUNAI", valTun)
+            cmdPenj.Parameters.AddWithValue("@NDEBET", 0)
+            cmdPenj.Parameters.AddWithValue("@NKREDIT", 0)
+            cmdPenj.Parameters.AddWithValue("@NKEMBALI", kembali)
+            cmdPenj.Parameters.AddWithValue("@NOCARD1", "-")
+            cmdPenj.Parameters.AddWithValue("@NMCARD1", "-")
+            cmdPenj.Parameters.AddWithValue("@JNCARD1", "-")
+            cmdPenj.Parameters.AddWithValue("@APPR1", "-")
+            cmdPenj.Parameters.AddWithValue("@NOCARD2", "-")
+            cmdPenj.Parameters.AddWithValue("@NMCARD2", "-")
+            cmdPenj.Parameters.AddWithValue("@JNCARD2", "-")
+            cmdPenj.Parameters.AddWithValue("@APPR2", "-")
+            cmdPenj.Parameters.AddWithValue("@NPIUTANG", 0)
             ' Concatenating with "" turns an unset member number into an empty string.
-            cini.Parameters.AddWithValue("@KODE", var.noMember & "")
-            cini.Parameters.AddWithValue("@LVOID", "F")
+            cmdPenj.Parameters.AddWithValue("@KODE", var.noMember & "")
+            cmdPenj.Parameters.AddWithValue("@LVOID", "F")
 
-            cini.Parameters.AddWithValue("@NPB", var.donasi)
-            cini.Parameters.AddWithValue("@LOK", var.lok)
-            cini.Parameters.AddWithValue("@STOTALP", 0)
+            cmdPenj.Parameters.AddWithValue("@NPB", var.donasi)
+            cmdPenj.Parameters.AddWithValue("@LOK", var.lok)
+            cmdPenj.Parameters.AddWithValue("@STOTALP", 0)
 
             ' A bill payment saves its result text. Every other sale saves the e-wallet message,
             ' which may be empty.
             If var.isAltera = 1 Then
-                cini.Parameters.AddWithValue("@TRXMSG", var.resultAltera)
+                cmdPenj.Parameters.AddWithValue("@TRXMSG", var.resultAltera)
             Else
-                cini.Parameters.AddWithValue("@TRXMSG", var.msgMcash)
+                cmdPenj.Parameters.AddWithValue("@TRXMSG", var.msgMcash)
             End If
 
 
-            cini.Parameters.AddWithValue("@PROMOTM", "F")
-            cini.Parameters.AddWithValue("@NOHP", var.nohp) 'no hp
-            cini.Parameters.AddWithValue("@EMAIL", var.email)
-            cini.CommandText = cini.CommandText + query
+            cmdPenj.Parameters.AddWithValue("@PROMOTM", "F")
+            cmdPenj.Parameters.AddWithValue("@NOHP", var.nohp) 'no hp
+            cmdPenj.Parameters.AddWithValue("@EMAIL", var.email)
+            cmdPenj.CommandText = cmdPenj.CommandText + insertPenj
 
             ' The item rows must be executed before the receipt header. A failure in either call
             ' rolls back everything staged in TransTunai, including psALTERRA and psELB. It does
@@ -590,7 +563,7 @@ gagal:
 
                 command.ExecuteNonQuery()
 
-                cini.ExecuteNonQuery()
+                cmdPenj.ExecuteNonQuery()
 
                 TransTunai.Commit()
                 e.Result = True
@@ -646,7 +619,6 @@ gagal:
                 btnBatalBayar.Enabled = True
                 Exit Sub
             End If
-            Dim ukurankertas As New Drawing.Printing.PaperSize("My Envelope", 250, 3000)
             ' The receipt is printed before the receipt number is posted and before var.nota is
             ' cleared below.
             printTunai(Trim(var.nota))
