@@ -52,15 +52,15 @@ Partial Public Class POSGarvarex
             Dim jmlData As Integer = e.Argument
             con.Open()
             Dim trans As OdbcTransaction
-            Dim sangData As OdbcCommand, tbillData As OdbcCommand, bjlData As OdbcCommand, logData As OdbcCommand
+            Dim tbillData As OdbcCommand, sangData As OdbcCommand, bjlData As OdbcCommand, logData As OdbcCommand
             ' All four commands share this transaction, so their statements are committed or
             ' rolled back as one unit.
             trans = con.BeginTransaction()
-            sangData = con.CreateCommand()
-            sangData.Transaction = trans
-            sangData.CommandType = CommandType.StoredProcedure
             tbillData = con.CreateCommand()
             tbillData.Transaction = trans
+            tbillData.CommandType = CommandType.StoredProcedure
+            sangData = con.CreateCommand()
+            sangData.Transaction = trans
             bjlData = con.CreateCommand()
             bjlData.Transaction = trans
             bjlData.CommandType = CommandType.StoredProcedure
@@ -78,7 +78,6 @@ Partial Public Class POSGarvarex
             Dim procTBill As String = "{call itera_psTBILL(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"
             Dim procBJL As String = "{call psBJL(?,?,?,?,?,?,?,?,?,?,?)}"
             Dim procLOG As String = "{call spLOG(?,?,?,?,?,?,?)}"
-            Dim jam As String = DateTime.Now.ToString("HHmmss")
 
             Dim stotal As Integer = 0, i As Integer = 0
 
@@ -87,36 +86,36 @@ Partial Public Class POSGarvarex
                 Dim qtyV As Decimal = DataGridView1.Item(2, i).Value
 
 
-                sangData.Parameters.AddWithValue("@NOTA", var.nota)
-                sangData.Parameters.AddWithValue("@TGL", tglJam)
-                sangData.Parameters.AddWithValue("@BARA", DataGridView1.Item(0, i).Value)
-                sangData.Parameters.AddWithValue("@NAMA", DataGridView1.Item(1, i).Value)
-                sangData.Parameters.AddWithValue("@QTY", qtyV)      '' jumlah
-                sangData.Parameters.AddWithValue("@SATUAN", DataGridView1.Item(3, i).Value)
-                sangData.Parameters.AddWithValue("@HARGA", DataGridView1.Item(4, i).Value)
-                sangData.Parameters.AddWithValue("@DISC", disc)     ' ushort,2
-                sangData.Parameters.AddWithValue("@TOTAL", DataGridView1.Item(6, i).Value)     '' harga per item 
-                sangData.Parameters.AddWithValue("@HARGAE", DataGridView1.Item(4, i).Value)
+                tbillData.Parameters.AddWithValue("@NOTA", var.nota)
+                tbillData.Parameters.AddWithValue("@TGL", tglJam)
+                tbillData.Parameters.AddWithValue("@BARA", DataGridView1.Item(0, i).Value)
+                tbillData.Parameters.AddWithValue("@NAMA", DataGridView1.Item(1, i).Value)
+                tbillData.Parameters.AddWithValue("@QTY", qtyV)      '' jumlah
+                tbillData.Parameters.AddWithValue("@SATUAN", DataGridView1.Item(3, i).Value)
+                tbillData.Parameters.AddWithValue("@HARGA", DataGridView1.Item(4, i).Value)
+                tbillData.Parameters.AddWithValue("@DISC", disc)     ' ushort,2
+                tbillData.Parameters.AddWithValue("@TOTAL", DataGridView1.Item(6, i).Value)     '' harga per item 
+                tbillData.Parameters.AddWithValue("@HARGAE", DataGridView1.Item(4, i).Value)
                 ' For an mcash sale column 7 holds the transaction message and is passed as is;
                 ' otherwise a blank value is stored as "0".
                 If var.isMcash = 1 Then
-                    sangData.Parameters.AddWithValue("@HAVER", Trim(DataGridView1.Item(7, i).Value))      'mcash TRXMSG
+                    tbillData.Parameters.AddWithValue("@HAVER", Trim(DataGridView1.Item(7, i).Value))      'mcash TRXMSG
                 Else
                     If Trim(DataGridView1.Item(7, i).Value) = "" Then
-                        sangData.Parameters.AddWithValue("@HAVER", "0") 'hpbb    
+                        tbillData.Parameters.AddWithValue("@HAVER", "0") 'hpbb    
                     Else
-                        sangData.Parameters.AddWithValue("@HAVER", Trim(DataGridView1.Item(7, i).Value)) 'hpbb      
+                        tbillData.Parameters.AddWithValue("@HAVER", Trim(DataGridView1.Item(7, i).Value)) 'hpbb      
                     End If
                 End If
-                sangData.Parameters.AddWithValue("@TOTALE", DataGridView1.Item(6, i).Value)
+                tbillData.Parameters.AddWithValue("@TOTALE", DataGridView1.Item(6, i).Value)
 
-                sangData.Parameters.AddWithValue("@LKBP", "T")
-                sangData.Parameters.AddWithValue("@BARA1", "-")
-                sangData.Parameters.AddWithValue("@SNV", "-")
-                sangData.Parameters.AddWithValue("@TIMBANG", "F")
+                tbillData.Parameters.AddWithValue("@LKBP", "T")
+                tbillData.Parameters.AddWithValue("@BARA1", "-")
+                tbillData.Parameters.AddWithValue("@SNV", "-")
+                tbillData.Parameters.AddWithValue("@TIMBANG", "F")
                 ' URUT numbers the line items from 1 in grid order.
-                sangData.Parameters.AddWithValue("@URUT", i + 1)
-                sangData.CommandText = sangData.CommandText + procTBill
+                tbillData.Parameters.AddWithValue("@URUT", i + 1)
+                tbillData.CommandText = tbillData.CommandText + procTBill
 
                 bjlData.Parameters.AddWithValue("@BARA", DataGridView1.Item(0, i).Value)
                 bjlData.Parameters.AddWithValue("@QTY", DataGridView1.Item(2, i).Value)
@@ -150,54 +149,54 @@ Partial Public Class POSGarvarex
                 voidBW.ReportProgress(Convert.ToInt32(i / jmlData * 100))
             End While
 
-            ' TBILL DATA
+            ' SANG DATA
             Dim kembaliDec As Integer
             ' Change is rounded to a whole number before it is stored.
             kembaliDec = Convert.ToInt32(var.kembali)
 
-            tbillData.Parameters.AddWithValue("@NOTA", var.nota)
-            tbillData.Parameters.AddWithValue("@TGL", tgl)
-            tbillData.Parameters.AddWithValue("@JAMD", CStr(TimeOfDay()))
-            tbillData.Parameters.AddWithValue("@USERID", Init.userid)
-            tbillData.Parameters.AddWithValue("@STOTAL", stotal)
+            sangData.Parameters.AddWithValue("@NOTA", var.nota)
+            sangData.Parameters.AddWithValue("@TGL", tgl)
+            sangData.Parameters.AddWithValue("@JAMD", CStr(TimeOfDay()))
+            sangData.Parameters.AddWithValue("@USERID", Init.userid)
+            sangData.Parameters.AddWithValue("@STOTAL", stotal)
 
-            tbillData.Parameters.AddWithValue("@DCARD", 0)      ' ushort,2
-            tbillData.Parameters.AddWithValue("@NDCARD", 0)
-            tbillData.Parameters.AddWithValue("@NVOC", var.voucher)    ' ushort,2
+            sangData.Parameters.AddWithValue("@DCARD", 0)      ' ushort,2
+            sangData.Parameters.AddWithValue("@NDCARD", 0)
+            sangData.Parameters.AddWithValue("@NVOC", var.voucher)    ' ushort,2
 
             ' Grand total is the line subtotal plus the donation, e.g. 50000 + 500 = 50500.
-            tbillData.Parameters.AddWithValue("@GTOTAL", stotal + var.donasi)      ' Decimal,11,2
-            tbillData.Parameters.AddWithValue("@NTUNAI", var.tunai)
-            tbillData.Parameters.AddWithValue("@NDEBET", 0)
-            tbillData.Parameters.AddWithValue("@NKREDIT", 0)   ' ushort
-            tbillData.Parameters.AddWithValue("@NKEMBALI", kembaliDec)
-            tbillData.Parameters.AddWithValue("@NOCARD1", "-")
-            tbillData.Parameters.AddWithValue("@NMCARD1", "-")
-            tbillData.Parameters.AddWithValue("@JNCARD1", "-")
-            tbillData.Parameters.AddWithValue("@APPR1", "-")
-            tbillData.Parameters.AddWithValue("@NOCARD2", "-")
-            tbillData.Parameters.AddWithValue("@NMCARD2", "-")
-            tbillData.Parameters.AddWithValue("@JNCARD2", "-")
-            tbillData.Parameters.AddWithValue("@APPR2", "-")
-            tbillData.Parameters.AddWithValue("@NPIUTANG", 0)
-            tbillData.Parameters.AddWithValue("@KODE", var.noMember)
+            sangData.Parameters.AddWithValue("@GTOTAL", stotal + var.donasi)      ' Decimal,11,2
+            sangData.Parameters.AddWithValue("@NTUNAI", var.tunai)
+            sangData.Parameters.AddWithValue("@NDEBET", 0)
+            sangData.Parameters.AddWithValue("@NKREDIT", 0)   ' ushort
+            sangData.Parameters.AddWithValue("@NKEMBALI", kembaliDec)
+            sangData.Parameters.AddWithValue("@NOCARD1", "-")
+            sangData.Parameters.AddWithValue("@NMCARD1", "-")
+            sangData.Parameters.AddWithValue("@JNCARD1", "-")
+            sangData.Parameters.AddWithValue("@APPR1", "-")
+            sangData.Parameters.AddWithValue("@NOCARD2", "-")
+            sangData.Parameters.AddWithValue("@NMCARD2", "-")
+            sangData.Parameters.AddWithValue("@JNCARD2", "-")
+            sangData.Parameters.AddWithValue("@APPR2", "-")
+            sangData.Parameters.AddWithValue("@NPIUTANG", 0)
+            sangData.Parameters.AddWithValue("@KODE", var.noMember)
             ' "T" flags this bill as voided.
-            tbillData.Parameters.AddWithValue("@LVOID", "T")
-            tbillData.Parameters.AddWithValue("@NPB", var.donasi)  ' donasi
-            tbillData.Parameters.AddWithValue("@LOK", var.lok)
-            tbillData.Parameters.AddWithValue("@STOTALP", 0)
-            tbillData.Parameters.AddWithValue("@TRXMSG", var.msgMcash)
-            tbillData.Parameters.AddWithValue("@PROMOTM", "F")
-            tbillData.Parameters.AddWithValue("@NOHP", "-")
-            tbillData.Parameters.AddWithValue("@EMAIL", "-")
-            tbillData.CommandText = tbillData.CommandText + procSANG
+            sangData.Parameters.AddWithValue("@LVOID", "T")
+            sangData.Parameters.AddWithValue("@NPB", var.donasi)  ' donasi
+            sangData.Parameters.AddWithValue("@LOK", var.lok)
+            sangData.Parameters.AddWithValue("@STOTALP", 0)
+            sangData.Parameters.AddWithValue("@TRXMSG", var.msgMcash)
+            sangData.Parameters.AddWithValue("@PROMOTM", "F")
+            sangData.Parameters.AddWithValue("@NOHP", "-")
+            sangData.Parameters.AddWithValue("@EMAIL", "-")
+            sangData.CommandText = sangData.CommandText + procSANG
 
             ' The statements run in this order and commit only after all four succeed; any
             ' exception rolls back items, bill, stock movement and log together.
             Try
                 bjlData.ExecuteNonQuery()
-                sangData.ExecuteNonQuery()
                 tbillData.ExecuteNonQuery()
+                sangData.ExecuteNonQuery()
                 logData.ExecuteNonQuery()
                 trans.Commit()
                 e.Result = True
