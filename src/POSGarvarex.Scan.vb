@@ -26,14 +26,13 @@ Partial Public Class POSGarvarex
     ''' </summary>
     Private Sub DataGridView1_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
         Try
-            Dim maxQ, isFound, resetMaxQ, intRowtemp, totPcs As Integer
-            Dim code, ketsat, ketsat2 As String
+            Dim isFound, resetMaxQ, minQ As Integer
+            Dim code, nama, satuan As String
 
-            Dim bx, bb, hjm, hbg, potonganLusin, haver As Decimal
-            Dim sat, hbest As String
+            Dim bx, bb, hjm, hbg, haver As Decimal
+            Dim hbest As String
 
             isFound = 0
-            totPcs = 0
             'set awal biar agak cepet..
             Dim intQTY As Decimal
             'If when barcode entery but qty = 0 then set to 1
@@ -72,11 +71,11 @@ Partial Public Class POSGarvarex
                         'Get Barcode length
                         Dim intLengthBarcode As Integer = DataGridView1.Rows(e.RowIndex).Cells("BARCODE").Value.Length
                         'Get Last character
-                        Dim strLastChar As String = DataGridView1.Rows(e.RowIndex).Cells("BARCODE").Value.Substring(intLengthBarcode - 1, intLengthBarcode / intLengthBarcode)
+                        Dim strLastChar As String = DataGridView1.Rows(e.RowIndex).Cells("BARCODE").Value.Substring(intLengthBarcode - 1, 1)
                         'Get QTY from barcode
-                        Dim intQTYBarcode As String = DataGridView1.Rows(e.RowIndex).Cells("BARCODE").Value.Substring(0, intLengthBarcode - 1)
+                        Dim qtyBarcode As String = DataGridView1.Rows(e.RowIndex).Cells("BARCODE").Value.Substring(0, intLengthBarcode - 1)
                         If strLastChar = "+" Then
-                            DataGridView1.Rows(e.RowIndex).Cells("QTY").Value = intQTYBarcode
+                            DataGridView1.Rows(e.RowIndex).Cells("QTY").Value = qtyBarcode
                             DataGridView1.Rows(e.RowIndex).Cells("BARCODE").Value = ""
                             SendKeys.Send("{UP}")
                         Else
@@ -103,10 +102,10 @@ Partial Public Class POSGarvarex
                             DataGridView1.Rows(e.RowIndex).Cells(0).Value = ""
                         Else
 
-                            intRowtemp = Trim(tbla.Rows(0).Item("MINQ"))
+                            minQ = Trim(tbla.Rows(0).Item("MINQ"))
                             code = tbla.Rows(0).Item("BARA1").ToString
-                            ketsat = tbla.Rows(0).Item("NAMA").ToString
-                            ketsat2 = Trim(tbla.Rows(0).Item("SATUAN").ToString)
+                            nama = tbla.Rows(0).Item("NAMA").ToString
+                            satuan = Trim(tbla.Rows(0).Item("SATUAN").ToString)
 
                             ' Math.Round rounds a midpoint to the even neighbour. 1250.5 gives
                             ' 1250 and 1251.5 gives 1252. hjm keeps the unrounded value for the
@@ -117,15 +116,11 @@ Partial Public Class POSGarvarex
                             hbest = Math.Round(tbla.Rows(0).Item("hbest"))
 
                             hbg = Math.Round(tbla.Rows(0).Item("hjualm"))
-                            potonganLusin = tbla.Rows(0).Item("hjualm")
                             haver = Math.Round(tbla.Rows(0).Item("haver"))
-                            sat = Trim(tbla.Rows(0).Item("bara1"))
 
                             ' resetMaxQ starts at the item's MAXQ and is only raised to 1000 when
                             ' a capped row is found.
                             resetMaxQ = tbla.Rows(0).Item("MAXQ")
-
-                            maxQ = tbla.Rows(0).Item("MAXQ").ToString
 
 
                             Dim isMatchFound As Boolean = False
@@ -152,7 +147,7 @@ Partial Public Class POSGarvarex
                                                 ' row up to exactly MINQ. With MINQ 3 and the row at
                                                 ' 2, it goes to 3 and the bonus item is handled. Any
                                                 ' other count falls through as no match.
-                                                If intRowtemp = QTYGM + 1 Then
+                                                If minQ = QTYGM + 1 Then
 
                                                     isMatchFound = True
 
@@ -399,12 +394,12 @@ Partial Public Class POSGarvarex
                             If isMatchFound = False Then
 
                                 DataGridView1.Rows(e.RowIndex).Cells("BARCODE").Value = code
-                                DataGridView1.Rows(e.RowIndex).Cells("BARANG").Value = ketsat
+                                DataGridView1.Rows(e.RowIndex).Cells("BARANG").Value = nama
                                 DataGridView1.Rows(e.RowIndex).Cells("QTY").Value = intQTY
                                 ' zqty is the line quantity times the item's QTY. Scanning 2 of an
                                 ' item whose QTY is 12 gives 24.
                                 DataGridView1.Rows(e.RowIndex).Cells("zqty").Value = intQTY * Trim(tbla.Rows(0).Item("QTY"))
-                                DataGridView1.Rows(e.RowIndex).Cells("SATUAN").Value = ketsat2
+                                DataGridView1.Rows(e.RowIndex).Cells("SATUAN").Value = satuan
                                 DataGridView1.Rows(e.RowIndex).Cells("DISC").Value = "0"
                                 DataGridView1.Rows(e.RowIndex).Cells(7).Value = haver
                                 DataGridView1.Rows(e.RowIndex).Cells(8).Value = tbla.Rows(0).Item("bara1")
@@ -588,9 +583,9 @@ Partial Public Class POSGarvarex
 
                                             DataGridView1.Rows.Add()
                                             DataGridView1.Rows(e.RowIndex + 1).Cells("BARCODE").Value = code
-                                            DataGridView1.Rows(e.RowIndex + 1).Cells("BARANG").Value = ketsat
+                                            DataGridView1.Rows(e.RowIndex + 1).Cells("BARANG").Value = nama
                                             DataGridView1.Rows(e.RowIndex + 1).Cells("QTY").Value = "1"
-                                            DataGridView1.Rows(e.RowIndex + 1).Cells("SATUAN").Value = ketsat2
+                                            DataGridView1.Rows(e.RowIndex + 1).Cells("SATUAN").Value = satuan
 
                                             DataGridView1.Rows(e.RowIndex + 1).Cells("HARGA").Value = tbla.Rows(0).Item("HJUAL")
                                             DataGridView1.Rows(e.RowIndex + 1).Cells("DISC").Value = "0"
@@ -655,7 +650,6 @@ Partial Public Class POSGarvarex
                                 ' subtotal shows only "Rp, ".
                                 lblSubTotalTop.Text = Format(Val(var.subTotalTop), "Rp, ###,###")
 
-                                totPcs = DataGridView1.Rows.Count
                                 ' One row is always the blank entry row, so it is left out of the
                                 ' count. Bonus rows are counted. Four grid rows show 3 items.
                                 lblTotItem.Text = DataGridView1.Rows.Count - 1
