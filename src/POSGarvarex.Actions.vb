@@ -206,7 +206,7 @@ Partial Public Class POSGarvarex
 
                     ' Only the first data node is used; a missing node or element throws and is
                     ' reported by the inner Catch as a lost connection.
-                    Dim List_book_xml As XmlNodeList = xmlDoc.DocumentElement.SelectNodes("/Garvarex/data")
+                    Dim memberData As XmlNodeList = xmlDoc.DocumentElement.SelectNodes("/Garvarex/data")
 
 
                     Dim jenis_member, nama_member, diskon As String
@@ -215,8 +215,8 @@ Partial Public Class POSGarvarex
                     nama_member = ""
                     diskon = ""
 
-                    jenis_member = List_book_xml(0).SelectSingleNode("jenis").InnerText
-                    nama_member = List_book_xml(0).SelectSingleNode("nama").InnerText
+                    jenis_member = memberData(0).SelectSingleNode("jenis").InnerText
+                    nama_member = memberData(0).SelectSingleNode("nama").InnerText
                     var.nameMember = nama_member
                     lblNameMember.Text = var.nameMember
 
@@ -334,7 +334,7 @@ Partial Public Class POSGarvarex
                     Dim hjual As String
                     Dim hjualPromo As String
                     Dim hjualm As String
-                    Dim besok As Date
+                    Dim tglBest As Date
 
                     bara1 = dt.Rows(0)("BARA1").ToString
                     nama = dt.Rows(0)("NAMA").ToString
@@ -351,7 +351,6 @@ Partial Public Class POSGarvarex
                     hjual = Math.Round(dt.Rows(0)("hjual"))
                     hjualPromo = dt.Rows(0)("hjual")
                     hjualm = Math.Round(dt.Rows(0)("hjualm"))
-                    hjualm = Math.Round(dt.Rows(0)("hjualm"))
                     row.Cells("BARCODE").Value = bara1
                     row.Cells("BARANG").Value = nama
                     row.Cells("QTY").Value = qty
@@ -359,15 +358,15 @@ Partial Public Class POSGarvarex
                     ' Without BEST2 the date is set in the past so the check below always picks
                     ' hjualm; hargaTetap is then never read.
                     If dt.Rows(0)("BEST2") Is DBNull.Value Then
-                        besok = DateTime.ParseExact("01/01/2000", "dd/mm/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo)
+                        tglBest = DateTime.ParseExact("01/01/2000", "dd/mm/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo)
                     Else
 
-                        besok = dt.Rows(0)("BEST2")
+                        tglBest = dt.Rows(0)("BEST2")
                         hargaTetap = dt.Rows(0)("HBEST")
                     End If
                     ' While BEST2 is today or later the fixed price HBEST applies, with "0"
                     ' meaning fall back to hjual.
-                    If Date.Compare(besok, Today()) >= 0 Then
+                    If Date.Compare(tglBest, Today()) >= 0 Then
                         If hargaTetap = "0" Then
                             hargaTetap = hjual
                             row.Cells("HARGA").Value = hargaTetap

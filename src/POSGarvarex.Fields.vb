@@ -23,7 +23,7 @@ Partial Public Class POSGarvarex
     ''' The formatted text converts back to a Date, so this holds today's date at midnight, read
     ''' under the current culture.
     ''' </summary>
-    Dim dateAsString As Date = DateTime.Now.ToString("yyyy/MM/dd")
+    Dim tanggalKomputer As Date = DateTime.Now.ToString("yyyy/MM/dd")
     Dim kdebet As String = "0"
     Dim kkredit As String = "0"
     Dim jnCard1 As String = "tes 1"

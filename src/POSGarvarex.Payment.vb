@@ -215,8 +215,8 @@ Partial Public Class POSGarvarex
                             ' The path is absolute, so the root must be Voucher. Only the first
                             ' data node is used.
                             Dim results As XmlNodeList = root.SelectNodes("/Voucher/data")
-                            Dim coutResult As Integer = results.Count
-                            If coutResult > 0 Then
+                            Dim countResult As Integer = results.Count
+                            If countResult > 0 Then
                                 Dim validdate As String = ""
                                 Dim nilai As String = ""
                                 validdate = results(0).SelectSingleNode("dvalid").InnerText

@@ -425,8 +425,8 @@ Partial Public Class POSGarvarex
             adptrCrud.Fill(dtCrud)
 
             ' Style 111 gives the server date as yyyy/mm/dd text with no time part. On a mismatch
-            ' with dateAsString, the form closes before any store settings load.
-            If dtDate.Rows(0)("DATE") = dateAsString Then
+            ' with tanggalKomputer, the form closes before any store settings load.
+            If dtDate.Rows(0)("DATE") = tanggalKomputer Then
                 Dim cmd1 As New Odbc.OdbcCommand("SELECT * FROM SISJ", con)
                 Dim adptr1 As New Odbc.OdbcDataAdapter(cmd1)
                 Dim dt1 As New DataTable
