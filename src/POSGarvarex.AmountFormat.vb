@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports CrystalDecisions.CrystalReports.Engine
 Imports lorbetra.Init
 Imports Newtonsoft.Json
 Imports RawPrint
@@ -13,9 +12,9 @@ Partial Public Class POSGarvarex
     Private Sub txtTunai_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTunai.KeyPress
         Try
             ' Only typed keys pass through KeyPress, so pasted text can still bring other
-            ' characters; the TextChanged handlers therefore check IsNumeric again. Chr(8) is let
-            ' through so backspace keeps working.
-            If Not (e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = Chr(8)) Then 'Chr(8) merupakan tombol backspace
+            ' characters; the TextChanged handlers therefore check IsNumeric again. Backspace is let
+            ' through so it keeps working.
+            If Not (e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = ControlChars.Back) Then
                 e.Handled = True
             End If
         Catch ex As Exception
@@ -50,13 +49,11 @@ Partial Public Class POSGarvarex
     End Sub
 
     Private Sub txtKdebet_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtKdebet.KeyPress
-        'Chr(8) merupakan tombol backspace
-        If Not (e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = Chr(8)) Then e.Handled = True
+        If Not (e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = ControlChars.Back) Then e.Handled = True
     End Sub
 
     Private Sub txtKkredit_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtKkredit.KeyPress
-        'Chr(8) merupakan tombol backspace
-        If Not (e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = Chr(8)) Then e.Handled = True
+        If Not (e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = ControlChars.Back) Then e.Handled = True
     End Sub
 
     Private Sub txtSubTotal_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSubTotal.TextChanged

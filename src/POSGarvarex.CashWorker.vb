@@ -1,8 +1,6 @@
 Imports Newtonsoft.Json.Linq
 Imports System.Net
 Imports System.IO
-Imports CrystalDecisions.CrystalReports.Engine
-Imports CrystalDecisions.Shared
 Imports System.Threading
 
 Imports System.Data.Odbc

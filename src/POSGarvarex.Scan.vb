@@ -1,9 +1,6 @@
 Imports System.IO.Ports
 Imports System.Data.Odbc
 Imports System.Drawing.Printing
-Imports CrystalDecisions.CrystalReports.Engine
-Imports CrystalDecisions
-Imports CrystalDecisions.Shared
 Imports Newtonsoft.Json
 Imports System.Globalization
 

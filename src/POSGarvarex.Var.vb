@@ -3,8 +3,6 @@ Imports System.Drawing.Printing
 Imports System.Data.SqlClient
 Imports Newtonsoft.Json
 Imports System.Security.Cryptography
-Imports CrystalDecisions.CrystalReports.Engine
-Imports CrystalDecisions.Shared
 
 Partial Public Class POSGarvarex
     Inherits System.Windows.Forms.Form
