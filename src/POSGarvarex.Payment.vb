@@ -234,7 +234,7 @@ Partial Public Class POSGarvarex
                                     txtTunai.Enabled = True
                                     txtTunai.Text = var.total
                                     Dim numbers As Integer = Convert.ToInt32(var.voucher)
-                                    lblNVoucer.Text = Format(Val(numbers), "###,###")
+                                    lblNVoucer.Text = Format(numbers, "###,###")
                                     'save voucher to memory
                                     Dim countVoucher As Integer = var.nVoucher.ToArray.Count
                                     ' ReDim Preserve grows the list by one. This relies on

@@ -82,7 +82,7 @@ Partial Public Class POSGarvarex
     ''' </summary>
     Private panjang As Object
     ''' <summary>
-    ''' All ten fields are String and start as Nothing until assigned. Code that reads them must
+    ''' All six fields are String and start as Nothing until assigned. Code that reads them must
     ''' handle Nothing as well as any text stored later.
     ''' </summary>
     Private noCard1 As String
