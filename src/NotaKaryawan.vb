@@ -35,7 +35,7 @@ Public Class NotaKaryawan
                 cmdDetail.Parameters.AddWithValue("@HARGA", g.Item(11, row).Value)
                 cmdDetail.Parameters.AddWithValue("@DISC", CDec(g.Item(5, row).Value))
                 cmdDetail.Parameters.AddWithValue("@TOTAL", g.Item(6, row).Value)
-                cmdDetail.Parameters.AddWithValue("@HARGAE", g.Item(12, row).Value)
+                cmdDetail.Parameters.AddWithValue("@HARGAE", CDec(g.Item(12, row).Value))
                 cmdDetail.Parameters.AddWithValue("@HAVER", If(Trim(g.Item(7, row).Value) = "", "0", Trim(g.Item(7, row).Value)))
                 cmdDetail.Parameters.AddWithValue("@TOTALE", g.Item(12, row).Value * g.Item(2, row).Value)
                 cmdDetail.Parameters.AddWithValue("@LKBP", "T")

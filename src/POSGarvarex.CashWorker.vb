@@ -83,7 +83,7 @@ Partial Public Class POSGarvarex
                 command.Parameters.AddWithValue("@HARGA", DataGridView1.Item(11, row).Value)
                 command.Parameters.AddWithValue("@DISC", disc)
                 command.Parameters.AddWithValue("@TOTAL", DataGridView1.Item(6, row).Value)
-                command.Parameters.AddWithValue("@HARGAE", DataGridView1.Item(12, row).Value)
+                command.Parameters.AddWithValue("@HARGAE", CDec(DataGridView1.Item(12, row).Value))
 
                 ' For e-wallet sales the trimmed value is sent even when empty. For other sales an
                 ' empty value is stored as "0".

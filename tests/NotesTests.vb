@@ -43,6 +43,22 @@ Public Class NotesTests
     End Sub
 
     <Fact>
+    Public Sub StaffNoteSavesPromotionBonusLine()
+        Ui(Sub()
+               NewSale()
+               Dim nota = Pos.stripNota.Text
+               Scan("3+")
+               Scan("8991005", 0)
+               OnDialog(Of lorbetra.NotaKaryawan)(Sub(n)
+                                                      n.txtKode.Text = "K01"
+                                                      n.btnSimpan.PerformClick()
+                                                  End Sub)
+               Pos.btnNkaryawan.PerformClick()
+               Assert.Equal(2000, Sql("select hargae::int from tbill where nota=? and bara='8991006'", nota).Rows(0)(0))
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ReprintWithApprovalAndCashInvoicePrintSavedReceipt()
         Ui(Sub()
                Dim nota = SavedSale()

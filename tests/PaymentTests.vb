@@ -66,6 +66,23 @@ Public Class PaymentTests
     End Sub
 
     <Fact>
+    Public Sub PromotionBonusLineIsSavedForCash()
+        Ui(Sub()
+               NewSale()
+               Dim nota = Pos.stripNota.Text
+               Scan("3+")
+               Scan("8991005", 0)
+               Pos.btnBayar.PerformClick()
+               Press("txtVoucher")
+               Pos.txtTunai.Text = "20000"
+               Press("txtTunai")
+               AwaitResult()
+               Assert.Equal(1, Sql("select count(*)::int from sang where nota=?", nota).Rows(0)(0))
+               Assert.Equal(2000, Sql("select hargae::int from tbill where nota=? and bara='8991006'", nota).Rows(0)(0))
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UnsavedSaleIsNotPrintedPostedOrShownAsPaid()
         Ui(Sub()
                NewSale()
