@@ -337,7 +337,7 @@ Partial Public Class POSGarvarex
                                                     DataGridView1.Rows.RemoveAt(e.RowIndex)
                                                     DataGridView1.Rows.Add()
 
-                                                    DataGridView1.CurrentCell = DataGridView1("BARCODE", DataGridView1.Rows.Count - 1)
+                                                    DataGridView1.CurrentCell = DataGridView1("barcode", DataGridView1.Rows.Count - 1)
 
                                                     Exit Sub
                                                 End If
@@ -367,7 +367,7 @@ Partial Public Class POSGarvarex
                                                     ' the next scan.
                                                     DataGridView1.Rows.RemoveAt(e.RowIndex)
                                                     DataGridView1.Rows.Add()
-                                                    DataGridView1.CurrentCell = DataGridView1("BARCODE", DataGridView1.Rows.Count - 1)
+                                                    DataGridView1.CurrentCell = DataGridView1("barcode", DataGridView1.Rows.Count - 1)
                                                 End If
 
                                                 ' The merged TOTAL is rounded, and DISC is not

@@ -42,6 +42,32 @@ Public Class SaleTests
     End Sub
 
     <Fact>
+    Public Sub RepeatedScanMergesAndLeavesTheCursorOnTheLastRow()
+        Ui(Sub()
+               NewSale()
+               Scan("8991003")
+               Scan("8991003")
+               Assert.Empty(Messages)
+               Assert.Equal("8991003|MIE INSTAN|2|20000|36000", Line(0))
+               Assert.Equal(Pos.DataGridView1.Rows.Count - 1, Pos.DataGridView1.CurrentCell.RowIndex)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RepeatedScanWithTypedQuantityTotalsTheMergedRow()
+        Ui(Sub()
+               lorbetra.POSGarvarex.var.isPromo = Nothing
+               NewSale()
+               Scan("8991001")
+               Dim r = Pos.DataGridView1.Rows.Count - 1
+               Scan("2+", r)
+               Scan("8991001", r)
+               Assert.Equal("8991001|SABUN MANDI|3|5000|15000", Line(0))
+               Assert.Equal(15000D, lorbetra.POSGarvarex.var.subTotalTop)
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UnknownOrInactiveBarcodeIsRefused()
         Ui(Sub()
                NewSale()
